@@ -20,7 +20,7 @@ Public Class SqlCeUpdateHelper
                    ByVal script As String,
                    ByVal scriptVer As Integer,
                    ByVal silent As Boolean,
-                    ByRef log As System.Text.StringBuilder)
+                    Optional ByRef log As System.Text.StringBuilder = Nothing)
         ' When LicOK is not True, TargetConnStr stays Nothing for every later step.
         If SqlCeHelperInfo.LicOK = True Then
             Me.TargetConnStr = connStr

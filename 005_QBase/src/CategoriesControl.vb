@@ -165,7 +165,7 @@ Public Class CategoriesControl
     Private Function CreateBullet(ByVal clr As Color) As System.Drawing.Image
         'Returns the image of a bullet drawn in the given color
 
-        Dim colBul As New ColorBullet
+        Dim colBul As New Bullets
         ' Nothing here is Color.Empty. Color equality also compares known-colour state, so a
         ' colour rebuilt with FromArgb from white's value is not equal to Color.White. Only the
         ' explicit Color.White passed for an empty colour cell gets the GhostWhite border.

@@ -434,15 +434,15 @@ Friend Class DbManager
 
         With HotKeysHelper.HotKey2
             .HotKeyName = SCREENCAPTURE_KEY
-            If My.Settings.HotKey1KeyCode = "" AndAlso
+            If My.Settings.HotKey2KeyCode = "" AndAlso
                My.Settings.HotKey2Modifiers = "" Then
                 My.Settings.HotKey2Modifiers = SELECTION_SCREENCAPTURE
             End If
             .KeyModShift = My.Settings.HotKey2Modifiers.Contains("S")
             .KeyModCtrl = My.Settings.HotKey2Modifiers.Contains("C")
             .KeyModAlt = My.Settings.HotKey2Modifiers.Contains("A")
-            If My.Settings.HotKey1KeyCode = "" Then
-                My.Settings.HotKey1KeyCode = kc.ConvertToInvariantString(Keys.Insert)
+            If My.Settings.HotKey2KeyCode = "" Then
+                My.Settings.HotKey2KeyCode = kc.ConvertToInvariantString(Keys.Insert)
             End If
             .Key = CType(kc.ConvertFromInvariantString(My.Settings.HotKey2KeyCode), Keys)
         End With

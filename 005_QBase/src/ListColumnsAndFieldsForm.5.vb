@@ -251,7 +251,7 @@ Partial Public Class ListColumnsAndFieldsForm
         ' For a Color structure, Nothing is Color.Empty. It is drawn like white, so an unset color
         ' and white give the same 16x16 icon.
         If clr = Nothing Then
-            Dim cb As New ColorBullet
+            Dim cb As New Bullets
             With cb
                 .Width = 16
                 .Height = 16
@@ -261,7 +261,7 @@ Partial Public Class ListColumnsAndFieldsForm
             End With
             Return cb.Image
         ElseIf clr = Color.White Then
-            Dim cb As New ColorBullet
+            Dim cb As New Bullets
             With cb
                 .Width = 16
                 .Height = 16
@@ -271,7 +271,7 @@ Partial Public Class ListColumnsAndFieldsForm
             End With
             Return cb.Image
         Else
-            Dim cb As New ColorBullet
+            Dim cb As New Bullets
             With cb
                 .Width = 16
                 .Height = 16

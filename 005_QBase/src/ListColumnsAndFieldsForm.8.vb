@@ -93,7 +93,7 @@ Partial Public Class ListColumnsAndFieldsForm
                         cDialog.Color = System.Drawing.Color.FromArgb(CInt(cell.Tag))
                         cDialog.SolidColorOnly = False
                         If cDialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                            Dim cb As ColorBullet = New ColorBullet
+                            Dim cb As Bullets = New Bullets
                             cb.Width = 16
                             cb.Height = 16
                             cb.BackColor = cDialog.Color

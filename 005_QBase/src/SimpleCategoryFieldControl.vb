@@ -94,7 +94,7 @@ Public Class SimpleCategoryFieldControl
     End Sub
 
     Private Function CreateBullet(clr As System.Drawing.Color) As Global.System.Drawing.Image
-        Dim bullet As New ColorBullet
+        Dim bullet As New Bullets
 
         ' An empty colour gives an all-white bullet. White gets a GhostWhite border so it stays
         ' visible on white.

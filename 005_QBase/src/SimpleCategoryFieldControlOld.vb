@@ -174,7 +174,7 @@ Public Class SimpleCategoryFieldControlOld
 #End Region
 
     Private Function CreateBullet(clr As System.Drawing.Color) As Global.System.Drawing.Image
-        Dim bullet As New ColorBullet
+        Dim bullet As New Bullets
 
         If clr = Nothing Then
             bullet.Width = 8

@@ -63,7 +63,7 @@ Public Class ViewSettingsPageFormatting
             Else
                 fontColor = Color.FromArgb(CInt(fmtInfo("FmtFontColor")))
             End If
-            Dim fontColorPaletteBitmap As New ColorBullet
+            Dim fontColorPaletteBitmap As New Bullets
             fontColorPaletteBitmap.Width = 16 : fontColorPaletteBitmap.Height = 16
             fontColorPaletteBitmap.BackColor = fontColor
             fontColorPaletteBitmap.BorderColor = Color.Gainsboro
@@ -77,7 +77,7 @@ Public Class ViewSettingsPageFormatting
             Else
                 rowColor = Color.FromArgb(CInt(fmtInfo("FmtRowColor")))
             End If
-            Dim rowColorPaletteBitmap As New ColorBullet
+            Dim rowColorPaletteBitmap As New Bullets
             rowColorPaletteBitmap.Width = 16 : rowColorPaletteBitmap.Height = 16
             rowColorPaletteBitmap.BackColor = rowColor
             rowColorPaletteBitmap.BorderColor = Color.Gainsboro
@@ -222,7 +222,7 @@ nextPass:
                         colorDlg.Color = cell.Style.BackColor
                         colorDlg.SolidColorOnly = False
                         If colorDlg.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                            Dim bp As New ColorBullet
+                            Dim bp As New Bullets
                             bp.Width = 16 : bp.Height = 16
                             bp.BackColor = colorDlg.Color
                             bp.BorderColor = Color.Gainsboro
@@ -237,7 +237,7 @@ nextPass:
                         colorDlg.Color = cell.Style.BackColor
                         colorDlg.SolidColorOnly = False
                         If colorDlg.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                            Dim bp As New ColorBullet
+                            Dim bp As New Bullets
                             bp.Width = 16 : bp.Height = 16
                             bp.BackColor = colorDlg.Color
                             bp.BorderColor = Color.Gainsboro
@@ -294,7 +294,7 @@ nextPass:
         ' Rows.Add() raises this before Initialize sets its values, so loaded colours overwrite
         ' these white defaults. White.ToArgb is -1.
         If Me.dgvFilters(FmtFontColor.Name, e.RowIndex).Value Is Nothing Then
-            Dim bp As New ColorBullet
+            Dim bp As New Bullets
             bp.Width = 16 : bp.Height = 16
             bp.BackColor = Color.White
             bp.BorderColor = Color.Gainsboro
@@ -303,7 +303,7 @@ nextPass:
             Me.dgvFilters(FmtFontColor.Name, e.RowIndex).Tag = Color.White.ToArgb
         End If
         If Me.dgvFilters(FmtRowColor.Name, e.RowIndex).Value Is Nothing Then
-            Dim bp As New ColorBullet
+            Dim bp As New Bullets
             bp.Width = 16 : bp.Height = 16
             bp.BackColor = Color.White
             bp.BorderColor = Color.Gainsboro

@@ -105,7 +105,7 @@ Partial Friend Class MyApplication
 
             ' Removed first so that a failure while exiting cannot re-enter this handler.
             UnregisterExceptionHandlers()
-            Application.Exit()
+            Windows.Forms.Application.Exit()
         Catch ex As Exception
             ' ... just give up in a manner
             ' that allows for the UI to kick off Logoff or Shutdown
@@ -115,7 +115,7 @@ Partial Friend Class MyApplication
                                 "QBase", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 UnregisterExceptionHandlers()
             Finally
-                Application.Exit()
+                Windows.Forms.Application.Exit()
             End Try
         End Try
     End Sub
