@@ -53,9 +53,9 @@ Public Class AccountManagementDialog
 
     Private Sub PreparePermissions()
         For Each drTree As DataRow In TreeData.dtTreeInfo.Rows
-            ' Rows with a null NodeStyle and root folders get no grid row, so no rights can be set
+            ' Rows with a null NodeStyle and folders get no grid row, so no rights can be set
             ' for them.
-            If Not IsDBNull(drTree("NodeStyle")) AndAlso CInt(drTree("NodeStyle")) <> NodeStyleEnum.Lib_RootFolder Then
+            If Not IsDBNull(drTree("NodeStyle")) AndAlso CInt(drTree("NodeStyle")) <> NodeStyleEnum.NaviFolder Then
                 Dim RowIx As Integer = dgvPermissions.Rows.Add()
                 dgvPermissions(ColNodeGuid.Name, RowIx).Value = drTree("NodeGUID")
                 dgvPermissions(ColNodeName.Name, RowIx).Value = drTree("NodeName")

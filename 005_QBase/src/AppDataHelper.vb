@@ -50,7 +50,7 @@ Public Class AppDataHelper
         If Debugger.IsAttached Then
             Return My.Settings.AppDebugDataDirectory
         ElseIf ApplicationDeployment.IsNetworkDeployed Then
-            Return My.Application.Deployment.DataDirectory
+            Return ApplicationDeployment.CurrentDeployment.DataDirectory
         Else
             ' DoNotVerify returns the path even when the folder does not exist yet.
             Return Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData, Environment.SpecialFolderOption.DoNotVerify) & "\" & AppDataSubdir

@@ -91,7 +91,7 @@ Friend Class DbManager
         ' others from the executable's folder.
         Dim AppPath As String
         If System.Deployment.Application.ApplicationDeployment.IsNetworkDeployed Then
-            AppPath = My.Application.Deployment.DataDirectory & "\Databases"
+            AppPath = System.Deployment.Application.ApplicationDeployment.CurrentDeployment.DataDirectory & "\Databases"
         Else
             AppPath = My.Application.Info.DirectoryPath & "\Databases"
         End If
@@ -246,10 +246,10 @@ Friend Class DbManager
             IconPicker = New IconData(DbConnStr)
             ' INITIALIZE DATA OBJECTS
 
-            UsersData.Initialize(DbConnStr)
+            UsersData.Initialize(DbConnStr, True)
 
             ' set design lock mode
-            TreeData.Initialize(DbConnStr)
+            TreeData.Initialize(DbConnStr, True)
 
             ' The parameters read below come from TreeData, which has to be initialized first.
             ParamsDefaultsHelper.InitializeDbParams()
@@ -270,7 +270,7 @@ Friend Class DbManager
 
 
             ' preload recent list for OpenDbScr screen
-            FileScreensEngine.SaveRecent()
+            FileScreensEngine.SaveRecent(True)
             MainWindow.OpenDbScr.LoadRecent()
 
             ' A file with no user accounts opens without login. An empty LoggedUserGuid then gets
@@ -333,7 +333,7 @@ Friend Class DbManager
             ObjTreeEng = New ObjectTreeEngine(MainWindow.TreeViewExtObjects, MainWindow.ObjectTreeContextMenuStrip)
 
             ' initialize all categories for design panel
-            CatsData.InitializeAll(DbConnStr)
+            CatsData.InitializeAll(DbConnStr, True)
 
             ' set main window caption
 

@@ -35,12 +35,13 @@ Public Class FileScreensEngine
     End Sub
 
     Public Shared Sub FeedTemplates()
-        ' Same table and query as FeedRecent, but with its own helper and DataTable.
+        ' Same table as FeedRecent, with its own helper and DataTable; templates are its rows that
+        ' are not recent files.
         thTemplates = New SqlCeTableHelper(GetDbSettingsConnectionString, "RecentDbFiles", False, Not AppVars.PowerMode)
         dtTemplates = thTemplates.DataTable
         thTemplates.SetPrimaryKey({"Path"}, True)
         Try
-            thTemplates.ExecuteSelectSql("SELECT * FROM RecentDbFiles WHERE [IsRecent] = 1 ORDER BY [Pinned] DESC, [Modified] DESC", True)
+            thTemplates.ExecuteSelectSql("SELECT * FROM RecentDbFiles WHERE [IsRecent] = 0 ORDER BY [Pinned] DESC, [Modified] DESC", True)
         Catch ex As Exception
             MsgBox(ex.ToString)
         End Try

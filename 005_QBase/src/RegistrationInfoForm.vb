@@ -32,7 +32,7 @@ Public Class RegistrationInfoForm
         ' Restart only when the user closes the dialog after at least one accepted key change.
         If e.CloseReason = CloseReason.UserClosing AndAlso RegInfoChanged = True Then
             MsgBox("The application will now be restarted.", MsgBoxStyle.Information, My.Application.Info.Title)
-            QBase.AppRestarting = True
+            AppVars.AppRestarting = True
             QBase.MainWindow.Close()
         End If
         MyBase.Dispose()

@@ -62,8 +62,8 @@ Public Class SettingsHotKeys
         End With
 
         With dtColInfo1.DefaultView
-            ' The copy hotkey can target only Category columns.
-            .RowFilter = String.Format("ColType = {0}", CInt(ColTypeEnum.Category).ToString)
+            ' The copy hotkey can target only Note columns.
+            .RowFilter = String.Format("ColType = {0}", CInt(ColTypesEnum.Note).ToString)
         End With
         With cbField1
             .DataSource = dtColInfo1.DefaultView
@@ -73,8 +73,8 @@ Public Class SettingsHotKeys
         End With
 
         With dtColInfo2.DefaultView
-            ' The capture hotkey can target Category or ExtPicture columns.
-            .RowFilter = String.Format("ColType = {0} OR ColType = {1}", CInt(ColTypeEnum.Category).ToString, CInt(ColTypeEnum.ExtPicture).ToString)
+            ' The capture hotkey can target Note or Image columns.
+            .RowFilter = String.Format("ColType = {0} OR ColType = {1}", CInt(ColTypesEnum.Note).ToString, CInt(ColTypesEnum.Image).ToString)
         End With
         With cbField2
             .DataSource = dtColInfo2.DefaultView

@@ -38,6 +38,7 @@ Public Class TabStrip
     Private b_BackColorBottom As Color = Color.GhostWhite
 
     Public Sub New()
+        MyBase.New()
         Me.GripStyle = ToolStripGripStyle.Hidden
         Me.CanOverflow = False
     End Sub

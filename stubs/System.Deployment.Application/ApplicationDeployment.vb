@@ -15,4 +15,22 @@ Public NotInheritable Class ApplicationDeployment
         End Get
     End Property
 
+    ''' <summary>
+    ''' Only a network-deployed program has a current deployment, so this always throws here.
+    ''' </summary>
+    Public Shared ReadOnly Property CurrentDeployment As ApplicationDeployment
+        Get
+            Throw New InvalidOperationException("The application is not network-deployed.")
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' The deployment's data folder; never reached, since there is no current deployment.
+    ''' </summary>
+    Public ReadOnly Property DataDirectory As String
+        Get
+            Return ""
+        End Get
+    End Property
+
 End Class

@@ -1,0 +1,25 @@
+''' <summary>
+''' Hosts a RecentTileUserControl as an item of the Open screen's strip. A click anywhere on the
+''' tile is passed on as a click of this item, so the strip's ItemClicked opens the file.
+''' </summary>
+Public Class RecentTileControlHost
+    Inherits ToolStripControlHost
+
+    Public Sub New()
+        MyBase.New(New RecentTileUserControl)
+        AddHandler Tile.Click, AddressOf Tile_Click
+        For Each c As Control In Tile.Controls
+            AddHandler c.Click, AddressOf Tile_Click
+        Next
+    End Sub
+
+    Public ReadOnly Property Tile As RecentTileUserControl
+        Get
+            Return CType(Me.Control, RecentTileUserControl)
+        End Get
+    End Property
+
+    Private Sub Tile_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Me.PerformClick()
+    End Sub
+End Class
