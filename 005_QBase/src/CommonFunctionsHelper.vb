@@ -4,6 +4,17 @@ Imports System.Runtime.InteropServices
 
 Friend Class CommonFunctionsHelper
 
+    ''' <summary>
+    ''' Clicks a strip's item as its strip's ItemClicked handlers expect: ToolStripItem.PerformClick
+    ''' raises ItemClicked on .NET but only the item's Click under Mono, so the strip's own
+    ''' OnItemClicked is called instead.
+    ''' </summary>
+    Friend Shared Sub PerformItemClick(ByVal item As ToolStripItem)
+        If item.Owner Is Nothing OrElse Not item.Enabled Then Exit Sub
+        GetType(ToolStrip).GetMethod("OnItemClicked", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic) _
+            .Invoke(item.Owner, New Object() {New ToolStripItemClickedEventArgs(item)})
+    End Sub
+
 #Region "Opens or starts a file in its associated application"
 
     ''' <summary>

@@ -167,7 +167,7 @@ Friend Class DbManager
                 .tslblCaptionText.Text = My.Application.Info.Title
 
                 ' select home and set visible elements
-                .tsbtnFile.PerformClick()
+                CommonFunctionsHelper.PerformItemClick(.tsbtnFile)
 
                 .tsbtnDesign.Visible = False
                 .tsbtnTools.Visible = False
@@ -383,7 +383,7 @@ Friend Class DbManager
                                 .TreeViewExtMain.SelectedNode = .TreeViewExtMain.Nodes(0)
                             Else
                                 ' Nothing could be selected, so the design view is opened instead.
-                                .tsbtnDesign.PerformClick()
+                                CommonFunctionsHelper.PerformItemClick(.tsbtnDesign)
                             End If
                         End If
                     End If

@@ -151,15 +151,15 @@ Partial Public Class ListColumnsAndFieldsForm
         ' Page buttons become usable only after the grid rows and TypeMatrixDict exist.
         TabStripStyle.Enabled = True
 
-        ' PerformClick raises ItemClicked, which feeds the page. A start page outside these three
+        ' PerformItemClick raises ItemClicked, which feeds the page. A start page outside these three
         ' values shows no page.
         Select Case myStartPage
             Case StartPageEnum.General
-                tsbtnStyleGeneral.PerformClick()
+                CommonFunctionsHelper.PerformItemClick(tsbtnStyleGeneral)
             Case StartPageEnum.TableColumns
-                tsbtnStyleForListColumns.PerformClick()
+                CommonFunctionsHelper.PerformItemClick(tsbtnStyleForListColumns)
             Case StartPageEnum.EntryFields
-                tsbtnStyleForEntryFields.PerformClick()
+                CommonFunctionsHelper.PerformItemClick(tsbtnStyleForEntryFields)
         End Select
     End Sub
 
@@ -322,7 +322,7 @@ Partial Public Class ListColumnsAndFieldsForm
 
         For Each dr As DataRow In dtColInfo.Rows   'We need to preload all the necessary catlist items
             ' Only category columns that name a linked category list have items to preload.
-            If CInt(dr("ColType")) = ColTypesEnum.CategoryLink AndAlso Not IsDBNull(dr("ColLinkedList")) Then
+            If CInt(dr("ColType")) = ColTypesEnum.Category AndAlso Not IsDBNull(dr("ColLinkedList")) Then
                 Dim catListGuid As Guid = DirectCast(dr("ColLinkedList"), Guid)
                 thCatItems.FillByParam("CatListGUID", catListGuid, False)
             End If

@@ -284,7 +284,7 @@ Public Class ListEntryForm
         'Display the first available card
         For Each tsbtn As ToolStripItem In Me.TabStripCards.Items
             If tsbtn.Tag IsNot Nothing AndAlso tsbtn.Tag.ToString = "1" Then
-                tsbtn.PerformClick()
+                CommonFunctionsHelper.PerformItemClick(tsbtn)
                 Exit For
             End If
         Next tsbtn

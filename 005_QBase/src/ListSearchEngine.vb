@@ -61,6 +61,7 @@ Public Class ListSearchEngine
         For Each dr As DataRow In LVC.MyEngine.myDataTable.Rows
             dr("RowFlag") = False
         Next
+        If Not BW.IsBusy Then BW.RunWorkerAsync(args)
     End Sub
 
     Private Class arg
@@ -74,8 +75,8 @@ Public Class ListSearchEngine
         Dim p As arg = CType(e.Argument, arg)
         Dim c As Integer
         Dim last As Integer = p.dt.Rows.Count - 1
-        If last <> 0 Then
-            For i As Integer = 0 To last - 1
+        If last >= 0 Then
+            For i As Integer = 0 To last
                 Dim row As DataRow = p.dt(i)
                 c += 1
                 ' Progress is reported on every tenth row only, which keeps the number of calls
@@ -87,9 +88,10 @@ Public Class ListSearchEngine
                 For Each crow As DataRow In p.dtci.Rows
                     ' Only note-type columns that hold a value are read, and ColGuid gives the
                     ' column name in the data row.
-                    If Not IsDBNull(crow("ColType")) AndAlso CInt(crow("ColType")) = FieldType.Note AndAlso Not IsDBNull(row(crow("ColGuid").ToString)) Then
-                        Dim rtf As Byte() = CType(row(crow("ColGuid").ToString), Byte())
-                        Dim s As String = GrabNoteText(rtf)
+                    If Not IsDBNull(crow("ColType")) AndAlso CInt(crow("ColType")) = ColTypesEnum.Note AndAlso Not IsDBNull(row(crow("ColGuid").ToString)) Then
+                        ' The cell holds the note's text preview; RTF bytes are read as RTF.
+                        Dim cell As Object = row(crow("ColGuid").ToString)
+                        Dim s As String = If(TypeOf cell Is Byte(), GrabNoteText(CType(cell, Byte())), cell.ToString)
                         If s.Length > 0 Then
                             ' CompareMethod.Text makes the match ignore case.
                             If InStr(s, p.t, CompareMethod.Text) > 0 Then

@@ -250,12 +250,12 @@ Public Class MainWindow
         End If
 
         If r Then
-            tsbtnHomeList.PerformClick()
+            CommonFunctionsHelper.PerformItemClick(tsbtnHomeList)
         Else
-            tsbtnFile.PerformClick()
+            CommonFunctionsHelper.PerformItemClick(tsbtnFile)
         End If
 
-        If r2 Then Ribbons.tsbtnCreate.PerformClick()
+        If r2 Then CommonFunctionsHelper.PerformItemClick(Ribbons.tsbtnCreate)
 
         ' On the first run after a version change, the stored version is updated and the
         ' install-success page opens once.
@@ -579,16 +579,16 @@ Public Class MainWindow
                     If AppVars.LoggedUserGuid = Guid.Empty OrElse AppVars.LoggedAsAdmin Then
                         tsbtnDesign.Visible = True
                         tsbtnTools.Visible = False
-                        tsbtnDesign.PerformClick()
+                        CommonFunctionsHelper.PerformItemClick(tsbtnDesign)
                     Else
                         tsbtnDesign.Visible = False
                         tsbtnTools.Visible = False
-                        tsbtnHomeFolder.PerformClick()
+                        CommonFunctionsHelper.PerformItemClick(tsbtnHomeFolder)
                     End If
                 Else
                     tsbtnDesign.Visible = False
                     tsbtnTools.Visible = False
-                    tsbtnHomeFolder.PerformClick()
+                    CommonFunctionsHelper.PerformItemClick(tsbtnHomeFolder)
                 End If
                 SplitContainerMain.BringToFront()
                 MyFolderCtrl.BringToFront()
@@ -606,14 +606,14 @@ Public Class MainWindow
                         ' An already open Design or View tab is kept; otherwise the Home list tab
                         ' is selected.
                         If Not (tsbtnDesign.Checked OrElse tsbtnHomeView.Checked) Then
-                            tsbtnHomeList.PerformClick()
+                            CommonFunctionsHelper.PerformItemClick(tsbtnHomeList)
                         End If
                     Else
                         tsbtnDesign.Visible = False
                         tsbtnHomeView.Visible = False
                         tsbtnTools.Visible = False
                         If Not tsbtnHomeView.Checked Then
-                            tsbtnHomeList.PerformClick()
+                            CommonFunctionsHelper.PerformItemClick(tsbtnHomeList)
                         End If
                     End If
                 Else
@@ -621,7 +621,7 @@ Public Class MainWindow
                     tsbtnHomeView.Visible = False
                     tsbtnTools.Visible = False
                     If Not tsbtnHomeView.Checked Then
-                        tsbtnHomeList.PerformClick()
+                        CommonFunctionsHelper.PerformItemClick(tsbtnHomeList)
                     End If
                 End If
                 ' The list control must exist before CreateAndInitializePreview, which shows the
@@ -667,17 +667,17 @@ Public Class MainWindow
                         tsbtnDesign.Visible = True
                         tsbtnTools.Visible = True
                         If Not tsbtnDesign.Checked Then
-                            tsbtnHomeCats.PerformClick()
+                            CommonFunctionsHelper.PerformItemClick(tsbtnHomeCats)
                         End If
                     Else
                         tsbtnDesign.Visible = False
                         tsbtnTools.Visible = False
-                        tsbtnHomeCats.PerformClick()
+                        CommonFunctionsHelper.PerformItemClick(tsbtnHomeCats)
                     End If
                 Else
                     tsbtnDesign.Visible = False
                     tsbtnTools.Visible = False
-                    tsbtnHomeCats.PerformClick()
+                    CommonFunctionsHelper.PerformItemClick(tsbtnHomeCats)
                 End If
                 SplitContainerMain.BringToFront()
                 MyCategoriesCtrl.BringToFront()
@@ -724,7 +724,7 @@ Public Class MainWindow
                 tsbtnDesign.Visible = True
                 tsbtnTools.Visible = True
                 If Not tsbtnDesign.Checked AndAlso Not tsbtnHomeView.Checked Then
-                    tsbtnHomeList.PerformClick()
+                    CommonFunctionsHelper.PerformItemClick(tsbtnHomeList)
                 End If
                 CreateAndInitializeListViewCtrl(CurObjectGuid, CurNodeGuid)
                 CreateAndInitializePreview()
@@ -763,7 +763,7 @@ Public Class MainWindow
                 tsbtnHomeView.Visible = True
                 tsbtnTools.Visible = True
                 If Not tsbtnDesign.Checked AndAlso Not tsbtnHomeView.Checked Then
-                    tsbtnHomeList.PerformClick()
+                    CommonFunctionsHelper.PerformItemClick(tsbtnHomeList)
                 End If
                 CreateAndInitializeListViewCtrl(CurObjectGuid, CurNodeGuid)
                 CreateAndInitializePreview()
@@ -801,7 +801,7 @@ Public Class MainWindow
                 tsbtnDesign.Visible = True
                 tsbtnTools.Visible = True
                 If Not tsbtnDesign.Checked Then
-                    tsbtnHomeCats.PerformClick()
+                    CommonFunctionsHelper.PerformItemClick(tsbtnHomeCats)
                 End If
                 SplitContainerMain.BringToFront()
                 MyCategoriesCtrl.BringToFront()

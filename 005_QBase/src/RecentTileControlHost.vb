@@ -20,6 +20,6 @@ Public Class RecentTileControlHost
     End Property
 
     Private Sub Tile_Click(ByVal sender As Object, ByVal e As EventArgs)
-        Me.PerformClick()
+        CommonFunctionsHelper.PerformItemClick(Me)
     End Sub
 End Class

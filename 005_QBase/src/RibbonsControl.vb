@@ -82,7 +82,7 @@ Public Class RibbonsControl
                 tsFile.Visible = True
                 ' Clicking Open goes through tsFile_ItemClicked, so the File ribbon opens on the
                 ' open-database screen with Open checked.
-                tsbtnOpen.PerformClick()
+                CommonFunctionsHelper.PerformItemClick(tsbtnOpen)
             Case Ribbon.HomeList
                 tsHomeList.Visible = True
                 ' MyListViewCtrl may not exist yet; in that case Add Row stays visible.

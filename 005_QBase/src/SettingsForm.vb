@@ -91,7 +91,7 @@ Public Class SettingsForm
 
     Private Sub SettingsForm_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         ' Opens on the General page with its button checked.
-        Me.tsbtnGeneral.PerformClick()
+        CommonFunctionsHelper.PerformItemClick(Me.tsbtnGeneral)
     End Sub
 
     Private Sub ToolStripMenu_ItemClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles ToolStripMenu.ItemClicked

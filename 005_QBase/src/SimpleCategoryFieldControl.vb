@@ -72,8 +72,8 @@ Public Class SimpleCategoryFieldControl
         MyCatListInfoRow = TreeData.dtCatListInfo.Rows.Find(fLinkedList)
         If MyCatListInfoRow IsNot Nothing Then
             If IsDBNull(MyCatListInfoRow("CatListStyle")) Then
-                ' A missing style is stored back into the shared info row as Catalog.
-                MyCatListInfoRow("CatListStyle") = CatGridControlNew.CatListStyleEnum.Catalog
+                ' A missing style is stored back into the shared info row as ColorsAndIcons, CategoriesControl's own default.
+                MyCatListInfoRow("CatListStyle") = CategoriesControl.CatListStyleEnum.ColorsAndIcons
             End If
             MyCatListStyle = CType(MyCatListInfoRow("CatListStyle"), CategoriesControl.CatListStyleEnum)
 

@@ -94,14 +94,14 @@ Public Class SimpleCategoryFieldControlOld
     End Sub
 
     ''' <summary>
-    ''' This mirrors FeedCatList in SimpleCategoryFieldControl: the style defaults to Catalog, and
+    ''' This mirrors FeedCatList in SimpleCategoryFieldControl: the style defaults to ColorsAndIcons, and
     ''' the combo is bound to a copy sorted by CatItemOrder with no item selected.
     ''' </summary>
     Private Sub FeedCatList()
         MyCatListInfoRow = TreeData.dtCatListInfo.Rows.Find(fLinkedList)
         If MyCatListInfoRow IsNot Nothing Then
             If IsDBNull(MyCatListInfoRow("CatListStyle")) Then
-                MyCatListInfoRow("CatListStyle") = CatGridControlNew.CatListStyleEnum.Catalog
+                MyCatListInfoRow("CatListStyle") = CategoriesControl.CatListStyleEnum.ColorsAndIcons
             End If
             MyCatListStyle = CType(MyCatListInfoRow("CatListStyle"), CategoriesControl.CatListStyleEnum)
 

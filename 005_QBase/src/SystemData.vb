@@ -71,10 +71,10 @@ Class AppVars
                     ' Locking hides Design and Tools, so if one of them is active, each visible
                     ' Home button is clicked in turn to leave it.
                     If MainWindow.tsbtnDesign.Checked OrElse MainWindow.tsbtnTools.Checked Then
-                        If MainWindow.tsbtnHomeCats.Visible Then MainWindow.tsbtnHomeCats.PerformClick()
-                        If MainWindow.tsbtnHomeFolder.Visible Then MainWindow.tsbtnHomeFolder.PerformClick()
-                        If MainWindow.tsbtnHomeList.Visible Then MainWindow.tsbtnHomeList.PerformClick()
-                        If MainWindow.tsbtnHomeView.Visible Then MainWindow.tsbtnHomeView.PerformClick()
+                        If MainWindow.tsbtnHomeCats.Visible Then CommonFunctionsHelper.PerformItemClick(MainWindow.tsbtnHomeCats)
+                        If MainWindow.tsbtnHomeFolder.Visible Then CommonFunctionsHelper.PerformItemClick(MainWindow.tsbtnHomeFolder)
+                        If MainWindow.tsbtnHomeList.Visible Then CommonFunctionsHelper.PerformItemClick(MainWindow.tsbtnHomeList)
+                        If MainWindow.tsbtnHomeView.Visible Then CommonFunctionsHelper.PerformItemClick(MainWindow.tsbtnHomeView)
                     End If
                 Else
                     MainWindow.tsbtnLocked.Visible = False

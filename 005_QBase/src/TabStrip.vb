@@ -355,7 +355,7 @@ Public Class TabStrip
                 If TypeOf itemUnderMouse Is ToolStripButton Then
                     ' A right-click on any ToolStripButton goes through the normal click path, so
                     ' a tab also becomes active. Non-tab buttons fire their click as well.
-                    itemUnderMouse.PerformClick()
+                    CommonFunctionsHelper.PerformItemClick(itemUnderMouse)
                 End If
             End If
         End If

@@ -436,7 +436,7 @@ Partial Class ViewSettingsForm
         Me.FilterCondition.DisplayStyleForCurrentCellOnly = True
         Me.FilterCondition.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.FilterCondition.HeaderText = "Condition"
-        Me.FilterCondition.Items.AddRange(New Object() {"Equal", "Not equal", "Lest than ", "Less than or equal", "Greater than", "Greater than or equal", "Between", "Contains ", "Does not contain"})
+        Me.FilterCondition.Items.AddRange(New Object() {"Equal", "Not equal", "Less than ", "Less than or equal", "Greater than", "Greater than or equal", "Between", "Contains ", "Does not contain"})
         Me.FilterCondition.MinimumWidth = 80
         Me.FilterCondition.Name = "FilterCondition"
         Me.FilterCondition.Width = 80
