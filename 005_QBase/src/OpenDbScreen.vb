@@ -40,7 +40,10 @@ Public Class OpenDbScreen
         Tile.Padding = New Padding(12)
 
         ' Pinned entries come first, then the most recently modified, then RecentOrder ascending.
-        FileScreensEngine.dtRecent.DefaultView.Sort = "Pinned DESC, Modified DESC, RecentOrder"
+        ' A failed FeedRecent leaves dtRecent empty, without columns to sort by.
+        If FileScreensEngine.dtRecent.Columns.Contains("Pinned") Then
+            FileScreensEngine.dtRecent.DefaultView.Sort = "Pinned DESC, Modified DESC, RecentOrder"
+        End If
         For Each linkView As DataRowView In FileScreensEngine.dtRecent.DefaultView
             Dim link As DataRow = linkView.Row
             Dim dBtn As New RecentTileControlHost()
