@@ -38,7 +38,11 @@ Public Class MainTreeEngine
         MyTree = tree
         MyMenu = menu
         With MyTree
+            ' Removing the selected node selects another, which may belong to the database closed
+            ' before this one, so the panel is not switched meanwhile.
+            EventLock = True
             .Nodes.Clear()
+            EventLock = False
             .Dock = DockStyle.Fill
             .DrawMode = TreeViewDrawMode.OwnerDrawText
             .LabelEdit = False
@@ -278,9 +282,15 @@ Public Class MainTreeEngine
             e.CancelEdit = True
             Exit Sub
         End If
-        GetNodeRow(e.Node)("NodeName") = e.Label
+        Dim row As DataRow = GetNodeRow(e.Node)
+        row("NodeName") = e.Label
         e.Node.ToolTipText = e.Label
         TreeData.UpdateMasterData()
+        ' The folder on show takes the new name in its panel too; the node's Text changes only
+        ' after this event.
+        If e.Node Is MyTree.SelectedNode AndAlso CInt(row("NodeStyle")) = NodeStyleEnum.NaviFolder Then
+            MainWindow.MyFolderCtrl.lblFolderName.Text = e.Label
+        End If
     End Sub
 
     Public Shared Sub MoveUp(ByVal save As Boolean)
