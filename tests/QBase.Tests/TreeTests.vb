@@ -84,6 +84,7 @@ Public Class TreeTests
         Assert.Equal("Office", w.MyFolderCtrl.lblFolderName.Text)
         ClickItem(w.Ribbons.tsbtnDown)
 
+        DbManager.LoadDatabase("")
         DbManager.LoadDatabase(dbPath)
         Assert.Equal({"Home", "Office"}, w.TreeViewExtMain.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text))
     End Sub
