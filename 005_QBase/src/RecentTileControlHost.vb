@@ -22,4 +22,11 @@ Public Class RecentTileControlHost
     Private Sub Tile_Click(ByVal sender As Object, ByVal e As EventArgs)
         CommonFunctionsHelper.PerformItemClick(Me)
     End Sub
+
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        ' Mono's host disposes its tile from the finalizer too, where the tile's double buffer,
+        ' already finalized, is freed a second time and the throw ends the program; .NET disposes
+        ' the hosted control only when disposing.
+        If disposing Then MyBase.Dispose(disposing)
+    End Sub
 End Class
