@@ -35,6 +35,11 @@ Friend Class LicKeyHelper
         If Len(LicenceKey) <> 24 Then
             Return False
         End If
+        ' A character outside the key alphabet (see ToByteArrayFromBase32Str) makes no valid key;
+        ' packing it there would overflow a byte and end the program.
+        If LicenceKey.Any(Function(c) InStr("123456789ABCDEFGHJKLMNPQRSTUWXYZ", c) = 0) Then
+            Return False
+        End If
 
         'Creating a SALTed string using data from my assembly and the licensee name
         Dim SaltedString As String = ScrStr & Licensee
