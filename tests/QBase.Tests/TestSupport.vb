@@ -19,7 +19,12 @@ Public Module TestSupport
     Public Function MainWindow() As MainWindow
         OpenGates()
         Dim w As MainWindow = QBase.My.MyProject.Forms.MainWindow
-        If Not w.Visible Then w.Show()
+        If Not w.Visible Then
+            w.Show()
+            ' Disposed before the test domain unloads: left to the finalizers, Mono's tool strip
+            ' hosts dispose their controls off the UI thread, which throws and ends the run.
+            AddHandler AppDomain.CurrentDomain.DomainUnload, Sub() w.Dispose()
+        End If
         Application.DoEvents()
         Return w
     End Function
