@@ -55,7 +55,13 @@ Public Class Evaluator
                 If String.Equals(m.Name, name, cmp) AndAlso ps.Length = args.Count Then
                     Dim values(ps.Length - 1) As Object
                     For i As Integer = 0 To ps.Length - 1
-                        values(i) = CTypeDynamic(args(i), ps(i).ParameterType)
+                        If TypeOf args(i) Is Date AndAlso ps(i).ParameterType Is GetType(String) Then
+                            ' A date handed to a text parameter is written yyyy/MM/dd, the form the
+                            ' formulas' date columns are given in and the date functions read.
+                            values(i) = CDate(args(i)).ToString("yyyy/MM/dd")
+                        Else
+                            values(i) = CTypeDynamic(args(i), ps(i).ParameterType)
+                        End If
                     Next
                     Return m.Invoke(env, values)
                 End If
