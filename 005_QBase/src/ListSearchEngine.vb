@@ -83,7 +83,7 @@ Public Class ListSearchEngine
                 ' back to the UI thread down.
                 If c = 10 Then
                     c = 0
-                    w.ReportProgress(i / last)
+                    w.ReportProgress(100 * i \ Math.Max(last, 1))
                 End If
                 For Each crow As DataRow In p.dtci.Rows
                     ' Only note-type columns that hold a value are read, and ColGuid gives the
@@ -96,7 +96,7 @@ Public Class ListSearchEngine
                             ' CompareMethod.Text makes the match ignore case.
                             If InStr(s, p.t, CompareMethod.Text) > 0 Then
                                 'found 
-                                w.ReportProgress(i / last, CType(row("RowGuid"), Guid))
+                                w.ReportProgress(100 * i \ Math.Max(last, 1), CType(row("RowGuid"), Guid))
                             End If
                         End If
                     End If
