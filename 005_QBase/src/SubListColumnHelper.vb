@@ -283,7 +283,7 @@ Public Class SubListColumnHelper
             Next
             ' Trim takes the characters of ", " as a set, so any commas or spaces at either end
             ' are removed, not just the final separator.
-            Return s.ToString.Trim(", ")
+            Return s.ToString.Trim(", ".ToCharArray)
         End If
     End Function
 End Class
