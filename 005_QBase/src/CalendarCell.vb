@@ -12,9 +12,12 @@ Public Class CalendarCell : Inherits DataGridViewTextBoxCell
                                                   ByVal initialFormattedValue As Object, _
                                                   ByVal cellStyle As DataGridViewCellStyle)
 
-        MyBase.InitializeEditingControl(rowIndex, initialFormattedValue, cellStyle)
+        ' Mono's text box cell puts a text box of its own in as the grid's editing control (its base
+        ' cell only checks there is one), and Mono gives the picker its grid only after this.
+        If Type.GetType("Mono.Runtime") Is Nothing Then MyBase.InitializeEditingControl(rowIndex, initialFormattedValue, cellStyle)
 
         Dim ctl As CalendarEditingControl = DataGridView.EditingControl
+        ctl.EditingControlDataGridView = DataGridView
 
         Dim col As CalendarColumn = Me.OwningColumn
 

@@ -1480,7 +1480,8 @@ Public Class ListEntryForm
     End Function
 
     Private Sub InputForm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-
+        ' The dialog was in edit mode all along; the application leaves it with the dialog.
+        Me.EditMode = False
     End Sub
 
     Private Sub VisibleFieldFlowPanel_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles VisibleFieldFlowPanel.MouseEnter

@@ -67,10 +67,13 @@ Public Class ListViewControl
     Private FmtMatches As New Dictionary(Of DataRow, DataGridViewCellStyle)
     Private RowColorCol, RowIconCol As String
     Private IconCache As New Dictionary(Of String, Image)
+    Private Shared ReadOnly NoImage As New Bitmap(1, 1)
     Private CanChange As Boolean
     Private IsLoading As Boolean
     Private LastSelRowGuid As Guid
     Private FreeFilterText As String = ""
+    ''' <summary>The view's filter when it is applied to the loaded rows rather than in the load.</summary>
+    Private ViewFilterOnRows As String = ""
 
 #Region "Initialize"
 
@@ -323,9 +326,18 @@ Public Class ListViewControl
     Public Sub RefreshValues()
         If Not Initialized Then Exit Sub
         StartLoading()
+        ViewFilterOnRows = ""
         If myViewInfoRow IsNot Nothing AndAlso IsTrue(myViewInfoRow("ViewFilterYN")) AndAlso _
             Not IsDBNull(myViewInfoRow("ViewFilter")) AndAlso myViewInfoRow("ViewFilter").ToString.Trim <> "" Then
-            MyEngine.Load(myViewInfoRow("ViewFilter").ToString)
+            Dim filter As String = myViewInfoRow("ViewFilter").ToString
+            If CalcCols.Any(Function(cir) filter.Contains(cir("ColGuid").ToString)) Then
+                ' A calculated column is not in the database, so such a filter, which the view
+                ' settings test as a DataColumn expression, goes on the loaded rows.
+                ViewFilterOnRows = filter
+                MyEngine.Load()
+            Else
+                MyEngine.Load(filter)
+            End If
         Else
             MyEngine.Load()
         End If
@@ -338,6 +350,7 @@ Public Class ListViewControl
         If Not Initialized Then Exit Sub
         If rowGuids Is Nothing Then rowGuids = New Guid() {}
         StartLoading()
+        ViewFilterOnRows = ""
         MyEngine.Load(rowGuids, True)
     End Sub
 
@@ -376,9 +389,9 @@ Public Class ListViewControl
     End Sub
 
     ''' <summary>
-    ''' Works out the calculated columns, row colours and icons and the sub-list summaries, then
-    ''' applies the view's sort and the free filter. Rows that came in unchanged are left unchanged,
-    ''' so the values worked out here are not sent back to the database as edits. The grid is bound
+    ''' Works out the calculated columns, row colours and icons, applies the view's sort, works out
+    ''' the sub-list summaries and applies the free filter. The calculated values are in no database
+    ''' column, so rows that came in unchanged are left unchanged by them. The grid is bound
     ''' again at the end: Mono's grid does not bind its columns to a table that reaches the
     ''' BindingSource after the grid was bound to it.
     ''' </summary>
@@ -390,23 +403,31 @@ Public Class ListViewControl
             If dr.RowState = DataRowState.Unchanged Then clean.Add(dr)
             ComputeRow(dr)
         Next
-        For Each h As SubListColumnHelper In SubListHelpers
-            h.Load()
-        Next
         For Each dr As DataRow In clean
             dr.AcceptChanges()
         Next
-        Binding.RaiseListChangedEvents = True
-        EvaluateFormatting()
-
         If myViewInfoRow IsNot Nothing AndAlso IsTrue(myViewInfoRow("ViewSortYN")) AndAlso Not IsDBNull(myViewInfoRow("ViewSort")) Then
             Try
-                ' Mono's BindingSource takes the column names without their brackets.
-                Binding.Sort = myViewInfoRow("ViewSort").ToString.Replace("[", "").Replace("]", "")
+                ' The rows themselves take the view's order. Under a sorted BindingSource a row moves
+                ' when its edit is committed, which happens while the grid is moving between cells,
+                ' and Mono's grid fails there.
+                For Each dr As DataRow In MyEngine.myDataTable.Select("", myViewInfoRow("ViewSort").ToString)
+                    If dr.RowState <> DataRowState.Unchanged Then Continue For
+                    Dim values As Object() = dr.ItemArray
+                    MyEngine.myDataTable.Rows.Remove(dr)
+                    MyEngine.myDataTable.Rows.Add(values).AcceptChanges()
+                Next
             Catch ex As Exception
                 ' A sort naming a column since deleted leaves the rows in load order.
             End Try
         End If
+        ' Sub-list summaries are kept in the list's table, so a row whose summary changed stays
+        ' changed and is saved with the next save.
+        For Each h As SubListColumnHelper In SubListHelpers
+            h.Load()
+        Next
+        Binding.RaiseListChangedEvents = True
+        EvaluateFormatting()
         ApplyFreeFilter()
         MyDGV.DataSource = Nothing
         MyDGV.DataSource = Binding
@@ -474,10 +495,9 @@ Public Class ListViewControl
             MyListData.UpdateColInfo()
             SaveRow(rowGuid, True)
             SelectRow(rowGuid)
-            Dim col As DataGridViewColumn = MyDGV.Columns.GetFirstColumn(DataGridViewElementStates.Visible)
-            While col IsNot Nothing AndAlso col.ReadOnly
-                col = MyDGV.Columns.GetNextColumn(col, DataGridViewElementStates.Visible, DataGridViewElementStates.None)
-            End While
+            ' Mono's grid returns Nothing from Columns.GetFirstColumn, so the columns are ordered here.
+            Dim col As DataGridViewColumn = (From c As DataGridViewColumn In MyDGV.Columns
+                                             Where c.Visible AndAlso Not c.ReadOnly Order By c.DisplayIndex).FirstOrDefault
             If col IsNot Nothing AndAlso MyDGV.CurrentRow IsNot Nothing Then
                 MyDGV.CurrentCell = MyDGV(col.Index, MyDGV.CurrentRow.Index)
                 MyDGV.BeginEdit(True)
@@ -489,6 +509,8 @@ Public Class ListViewControl
                     MyListData.UpdateColInfo()
                     SaveRow(rowGuid, True)
                     SelectRow(rowGuid)
+                    ' The pane loaded the row while it was still blank.
+                    RaiseSelectedEntry(True)
                 Else
                     ' The entry is dropped and its ids are given back.
                     dr.Delete()
@@ -543,10 +565,11 @@ Public Class ListViewControl
         If dr Is Nothing Then Exit Sub
         Dim wasUnchanged As Boolean = (dr.RowState = DataRowState.Unchanged)
         ComputeRow(dr)
+        If wasUnchanged Then dr.AcceptChanges()
+        ' Sub-list summaries are kept in the list's table, so a changed one is saved with the row.
         For Each h As SubListColumnHelper In SubListHelpers
             h.Load(rowGuid)
         Next
-        If wasUnchanged Then dr.AcceptChanges()
         If persist Then MyEngine.myTableHelper.Update()
         EvaluateFormatting()
         MyDGV.Invalidate()
@@ -577,8 +600,9 @@ Public Class ListViewControl
 
     Private Sub ApplyFreeFilter()
         If Binding.DataSource Is Nothing Then Exit Sub
+        Dim viewFilter As String = If(ViewFilterOnRows = "", "", "(" & ViewFilterOnRows & ") AND ")
         If FreeFilterText = "" Then
-            Binding.RemoveFilter()
+            If viewFilter = "" Then Binding.RemoveFilter() Else Binding.Filter = ViewFilterOnRows
             Exit Sub
         End If
         ' Quotes are doubled and the LIKE wildcards bracketed, so the text matches as typed.
@@ -599,7 +623,7 @@ Public Class ListViewControl
             End If
         Next
         parts.Add(String.Format("[{0}] = True", ListEngine.RowFlagColName))
-        Binding.Filter = String.Join(" OR ", parts)
+        Binding.Filter = viewFilter & "(" & String.Join(" OR ", parts) & ")"
     End Sub
 
 #End Region
@@ -695,6 +719,8 @@ Public Class ListViewControl
             If TypeOf e.Value Is Byte() Then e.Value = StreamConvertHelper.BytesToImage(CType(e.Value, Byte()))
             e.FormattingApplied = True
         End If
+        ' Mono paints a red cross in an image cell without an image, where .NET paints nothing.
+        If TypeOf col Is DataGridViewImageColumn AndAlso e.Value Is Nothing Then e.Value = NoImage
 
         Dim dr As DataRow = drv.Row
         If Not IsDBNull(dr(ListEngine.RowColorColName)) Then e.CellStyle.BackColor = Color.FromArgb(CInt(dr(ListEngine.RowColorColName)))
