@@ -421,8 +421,7 @@ Public Class ListViewControl
                 ' A sort naming a column since deleted leaves the rows in load order.
             End Try
         End If
-        ' Sub-list summaries are kept in the list's table, so a row whose summary changed stays
-        ' changed and is saved with the next save.
+        ' The sub-list summaries are columns of the table, kept as changes (see SaveRow).
         For Each h As SubListColumnHelper In SubListHelpers
             h.Load()
         Next
@@ -566,7 +565,8 @@ Public Class ListViewControl
         Dim wasUnchanged As Boolean = (dr.RowState = DataRowState.Unchanged)
         ComputeRow(dr)
         If wasUnchanged Then dr.AcceptChanges()
-        ' Sub-list summaries are kept in the list's table, so a changed one is saved with the row.
+        ' A sub-list summary is a column of the table: a new one goes to the database with the row,
+        ' or the row's next update no longer finds the row it read.
         For Each h As SubListColumnHelper In SubListHelpers
             h.Load(rowGuid)
         Next
