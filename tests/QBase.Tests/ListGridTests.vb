@@ -134,9 +134,12 @@ Public Class ListGridTests
     ''' Selects a list in the object tree, as a click does, and waits for its rows.
     ''' </summary>
     Private Function OpenList(ByVal listGuid As Guid) As ListViewControl
-        w.TreeViewExtObjects.SelectedNode = Nothing
-        w.TreeViewExtObjects.SelectedNode = w.TreeViewExtObjects.Nodes("Lists").Nodes(listGuid.ToString)
-        Return Loaded(w.MyListViewCtrl)
+        ' A message nobody expects, such as a failed load's, is closed rather than waited on.
+        Using New DialogAnswerer()
+            w.TreeViewExtObjects.SelectedNode = Nothing
+            w.TreeViewExtObjects.SelectedNode = w.TreeViewExtObjects.Nodes("Lists").Nodes(listGuid.ToString)
+            Return Loaded(w.MyListViewCtrl)
+        End Using
     End Function
 
     Private Shared Function Loaded(ByVal lvc As ListViewControl) As ListViewControl
