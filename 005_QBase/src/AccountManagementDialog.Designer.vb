@@ -292,7 +292,6 @@ Partial Class AccountManagementDialog
         '
         Me.btnTurnOffAccounts.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
         Me.btnTurnOffAccounts.BackColor = System.Drawing.Color.Gainsboro
-        Me.btnTurnOffAccounts.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.btnTurnOffAccounts.FlatAppearance.BorderColor = System.Drawing.Color.Crimson
         Me.btnTurnOffAccounts.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.btnTurnOffAccounts.Location = New System.Drawing.Point(35, 11)

@@ -259,6 +259,9 @@ Public Class AccountManagementDialog
     End Sub
 
     Private Sub btnTurnOffAccounts_Click(sender As System.Object, e As System.EventArgs) Handles btnTurnOffAccounts.Click
+        ' The button sets no DialogResult of its own: Mono closes a modal form as soon as a button
+        ' sets one, before Click runs, and the question below then never shows. Cancel is set here
+        ' instead, on either answer, as the button did on .NET.
         If MsgBox("Are you sure you want to turn off user accounts?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.Yes Then
 
             ' cancella i permessi e gli utenti
@@ -276,11 +279,13 @@ Public Class AccountManagementDialog
             UsersData.UpdateUserAccounts()
             TreeData.SetDbParam(TreeData.DbParamsEnum.AccountsActive, False.ToString, True)
             DialogResult = DialogResult.Cancel
-            ' The button's DialogResult is Cancel. Resetting Modified here keeps FormClosing from
-            ' asking again or reloading the accounts that were just deleted.
+            ' Resetting Modified here keeps FormClosing from asking again or reloading the
+            ' accounts that were just deleted.
             Modified = False
             AppVars.LoggedUserGuid = Guid.Empty
             Me.Close()
+        Else
+            DialogResult = DialogResult.Cancel
         End If
     End Sub
 
