@@ -128,6 +128,11 @@ Public Class MainTreeEngine
                 MyTree.Nodes.Add(CreateNode(row))
             End If
         Next
+        ' Folders take no rights, so a user who is not an administrator sees one only through the
+        ' items he may read; one who may read nothing gets the empty navigation LoadDatabase refuses.
+        For Each tn As TreeNode In MyTree.Nodes.Cast(Of TreeNode)().ToArray()
+            If tn.Nodes.Count = 0 AndAlso Not CanRead(GetNodeRow(tn)) Then tn.Remove()
+        Next
         For Each tn As TreeNode In MyTree.Nodes
             If Not collapsed.Contains(tn.Name) Then tn.Expand()
         Next
