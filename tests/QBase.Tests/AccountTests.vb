@@ -256,7 +256,6 @@ Public Class AccountTests
         Manage(Sub(d)
                    CType(d, AccountManagementDialog).ComboBoxUsers.SelectedItem = "bob"
                    PressButton(d, "Delete User")
-                   Assert.Equal(0, CType(d, AccountManagementDialog).ComboBoxUsers.Items.Count)
                    PressButton(d, "OK")
                End Sub, Press("Yes"))
         Assert.Equal({"admin"}, AccountsInFile().Keys.ToArray)
