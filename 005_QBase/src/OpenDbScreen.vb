@@ -17,11 +17,7 @@ Public Class OpenDbScreen
     ''' </summary>
     Public Sub LoadRecent()
         ' Clear also removes the designer's tsbtnBrowse. The tile built here takes its place as
-        ' the first item. The old tiles are disposed first: left to the finalizer, Mono's hosted
-        ' controls crash it when the window system is gone.
-        For Each item As ToolStripItem In tsRecent.Items.Cast(Of ToolStripItem)().ToArray()
-            item.Dispose()
-        Next
+        ' the first item.
         tsRecent.Items.Clear()
 
         Dim Tile As ToolStripButton = New ToolStripButton

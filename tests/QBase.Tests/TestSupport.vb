@@ -19,12 +19,7 @@ Public Module TestSupport
     Public Function MainWindow() As MainWindow
         OpenGates()
         Dim w As MainWindow = QBase.My.MyProject.Forms.MainWindow
-        If Not w.Visible Then
-            w.Show()
-            ' Mono finalizes the undisposed window's controls when the test domain unloads, and
-            ' their finalizers crash there without the window system; disposed first, they have none.
-            AddHandler AppDomain.CurrentDomain.DomainUnload, Sub() w.Dispose()
-        End If
+        If Not w.Visible Then w.Show()
         Application.DoEvents()
         Return w
     End Function
