@@ -210,12 +210,17 @@ Public Class PublishToExcelClass
             totalCols = 16384
         End If
         Dim totalRows As Integer = myDGV.Rows.Count
+        ' The visible columns in display order. Mono's GetFirstColumn, GetNextColumn and
+        ' GetLastColumn always return Nothing, so the walks below step through this list instead.
+        Dim visibleCols As List(Of DataGridViewColumn) = myDGV.Columns.Cast(Of DataGridViewColumn)().Where(Function(x) x.Visible).OrderBy(Function(x) x.DisplayIndex).ToList
         ' An empty grid leaves the sheet blank, with no headers or title.
         If totalRows = 0 Then
             Exit Sub
         End If
 
-        ' Setup advice if guest
+        ' Setup advice if guest; the handler is taken off first so that it runs once, not once
+        ' for every sheet built before.
+        RemoveHandler SpreadsheetInfo.FreeLimitReached, AddressOf LimitReached
         AddHandler SpreadsheetInfo.FreeLimitReached, New EventHandler(Of FreeLimitEventArgs)(AddressOf LimitReached)
 
         With sheet
@@ -250,7 +255,7 @@ Public Class PublishToExcelClass
             If ShowColumnHeaders Then
                 ' Visible columns only, walked in display order; the sheet column advances by one
                 ' per visible column, so hidden columns leave no gaps.
-                col = myDGV.Columns.GetFirstColumn(DataGridViewElementStates.Visible, DataGridViewElementStates.None)
+                col = visibleCols(0)
                 ' c is the column counter for Excel
                 c = intTitle + StartColumnIx - 1
                 While True
@@ -295,11 +300,11 @@ Public Class PublishToExcelClass
                         End With
                     End If
 
-                    ' Stops at the last visible column, before GetNextColumn runs past the end.
-                    If col Is myDGV.Columns.GetLastColumn(DataGridViewElementStates.Visible, DataGridViewElementStates.None) Then
+                    ' Stops at the last visible column, before the next step runs past the end.
+                    If col Is visibleCols.Last Then
                         Exit While
                     End If
-                    col = myDGV.Columns.GetNextColumn(col, DataGridViewElementStates.Visible, DataGridViewElementStates.None)
+                    col = visibleCols(visibleCols.IndexOf(col) + 1)
                 End While
                 ' The column after the last data column gets the same margin width as the column
                 ' before the first.
@@ -366,7 +371,7 @@ Public Class PublishToExcelClass
                 End If
             Next
 
-            col = myDGV.Columns.GetFirstColumn(DataGridViewElementStates.Visible, DataGridViewElementStates.None)
+            col = visibleCols(0)
             c = intTitle + StartColumnIx - 1
             While True
                 c += 1
@@ -443,10 +448,10 @@ Public Class PublishToExcelClass
                     End If
                 Next
 
-                If col Is myDGV.Columns.GetLastColumn(DataGridViewElementStates.Visible, DataGridViewElementStates.None) Then
+                If col Is visibleCols.Last Then
                     Exit While
                 End If
-                col = myDGV.Columns.GetNextColumn(col, DataGridViewElementStates.Visible, DataGridViewElementStates.None)
+                col = visibleCols(visibleCols.IndexOf(col) + 1)
             End While
 
         End With
