@@ -76,7 +76,7 @@ Public Class ImportExportHelper
             If colrow.RowState <> DataRowState.Deleted AndAlso _
                 Not IsDBNull(colrow("ColType")) AndAlso _
                 Not IsDBNull(colrow("ColName")) AndAlso _
-                allowedImportColTypes.Contains(CType(colrow("ColType"), ColTypesEnum)) Then
+                allowedexportColTypes.Contains(CType(colrow("ColType"), ColTypesEnum)) Then
                 If IsDBNull(colrow("ColRequiredYN")) Then
                     colrow("ColRequiredYN") = False
                 End If
@@ -84,7 +84,7 @@ Public Class ImportExportHelper
                                                     colrow("ColName").ToString)
             End If
         Next colrow
-        ExportCsvEngine.DoExport()
+        Return ExportCsvEngine.DoExport()
     End Function
 
     ''' <summary>
