@@ -246,6 +246,9 @@ Public Class ImportSqlCeDialog
             myDataHelperSource.Initialize("Data Source = " & tbFilePath.Text, ComboBoxTable.SelectedValue.ToString, False)
             myDataHelperSource.FillDataTable()
             dtSource = myDataHelperSource.DataTable
+            ' dtSource is the same table refilled with the new table's columns. Mono's grid neither
+            ' follows that change nor rebinds to the same source, so it is unbound first.
+            dgvPreview.DataSource = Nothing
             dgvPreview.DataSource = dtSource
             SourceFileInitialized = PrepareMapping()
         End If
