@@ -1029,7 +1029,7 @@ Public Class MainWindow
             If MyListViewCtrl.MyEngine.myDataTable.Columns.Contains(ColGuidA) Then
                 Dim NewRow As DataRow = MyListViewCtrl.MyEngine.myDataTable.NewRow
                 NewRow.Item("RowGuid") = Guid.NewGuid
-                NewRow.Item(ColGuidA) = TextByteArray
+                NewRow.Item(ColGuidA) = SaveHotKeyNote(ColGuidA, NewRow, TextByteArray)
                 MyListViewCtrl.MyEngine.myDataTable.Rows.Add(NewRow)
                 MyListViewCtrl.MyEngine.myTableHelper.Update()
                 ' Moves the binding to the new row so it becomes current.
@@ -1044,7 +1044,7 @@ Public Class MainWindow
                 ' Stays an empty array when the capture returns False.
                 ImageByteArray = StreamConvertHelper.ImageToBytes(ImageIn, System.Drawing.Imaging.ImageFormat.Jpeg)
             End If
-            Dim ListGuidB As String = TreeData.GetDbParamAsString(TreeData.DbParamsEnum.HotKey1ListGuid)
+            Dim ListGuidB As String = TreeData.GetDbParamAsString(TreeData.DbParamsEnum.HotKey2ListGuid)
             Dim DestinationNodes As TreeNode() = TreeViewExtMain.Nodes.Find(ListGuidB, True)
             If DestinationNodes.Length > 0 Then
                 TreeViewExtMain.SelectedNode = DestinationNodes(0)
@@ -1076,7 +1076,7 @@ Public Class MainWindow
                                 If MyListViewCtrl.MyEngine.myDataTable.Columns.Contains(ColGuidStrB) Then
                                     Dim NewRow As DataRow = MyListViewCtrl.MyEngine.myDataTable.NewRow
                                     NewRow.Item("RowGuid") = Guid.NewGuid
-                                    NewRow.Item(ColGuidStrB) = ImageByteArray
+                                    NewRow.Item(ColGuidStrB) = SaveHotKeyNote(ColGuidStrB, NewRow, ImageByteArray)
                                     MyListViewCtrl.MyEngine.myDataTable.Rows.Add(NewRow)
                                     MyListViewCtrl.MyEngine.myTableHelper.Update()
                                     MyListViewCtrl.Binding.Position = MyListViewCtrl.MyEngine.myDataTable.Rows.IndexOf(NewRow)
@@ -1097,6 +1097,20 @@ Public Class MainWindow
             Me.Activate()
         End If
     End Sub
+
+    ''' <summary>
+    ''' A note column's cell holds only a text preview and the note itself is an Attachments row,
+    ''' as the entry form's note field keeps them; this stores the hot key's RTF so and returns the
+    ''' preview for the new row's cell.
+    ''' </summary>
+    Private Function SaveHotKeyNote(ByVal colGuid As String, ByVal row As DataRow, ByVal rtf As Byte()) As String
+        Using note As New RichTextFieldControl
+            note.Feed(Guid.Parse(colGuid), CType(row.Item("RowGuid"), Guid), CurObjectGuid)
+            note.MyRTE.MyRTB.LoadFile(New System.IO.MemoryStream(rtf), RichTextBoxStreamType.RichText)
+            note.Save()
+            Return note.GetTextPreview(True, 3999)
+        End Using
+    End Function
 
     Private Sub TreeViewExtMain_AfterSelect(sender As Object, e As TreeViewEventArgs) Handles TreeViewExtMain.AfterSelect
         ' Selecting in one tree clears the other, so FormClosing finds at most one selected node.
