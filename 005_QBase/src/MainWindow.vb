@@ -1086,7 +1086,7 @@ Public Class MainWindow
                             If MyListViewCtrl.MyEngine.myDataTable.Columns.Contains(ColGuidStrB) Then
                                 Dim NewRow As DataRow = MyListViewCtrl.MyEngine.myDataTable.NewRow
                                 NewRow.Item("RowGuid") = Guid.NewGuid
-                                NewRow.Item(ColGuidStrB) = ImageByteArray
+                                NewRow.Item(ColGuidStrB) = SaveHotKeyPicture(ColGuidStrB, NewRow, ImageIn)
                                 MyListViewCtrl.MyEngine.myDataTable.Rows.Add(NewRow)
                                 MyListViewCtrl.MyEngine.myTableHelper.Update()
                                 MyListViewCtrl.Binding.Position = MyListViewCtrl.MyEngine.myDataTable.Rows.IndexOf(NewRow)
@@ -1101,7 +1101,7 @@ Public Class MainWindow
     ''' <summary>
     ''' A note column's cell holds only a text preview and the note itself is an Attachments row,
     ''' as the entry form's note field keeps them; this stores the hot key's RTF so and returns the
-    ''' preview for the new row's cell.
+    ''' preview for the new row's cell. SaveHotKeyPicture does the same for a picture column.
     ''' </summary>
     Private Function SaveHotKeyNote(ByVal colGuid As String, ByVal row As DataRow, ByVal rtf As Byte()) As String
         Using note As New RichTextFieldControl
@@ -1109,6 +1109,15 @@ Public Class MainWindow
             note.MyRTE.MyRTB.LoadFile(New System.IO.MemoryStream(rtf), RichTextBoxStreamType.RichText)
             note.Save()
             Return note.GetTextPreview(True, 3999)
+        End Using
+    End Function
+
+    Private Function SaveHotKeyPicture(ByVal colGuid As String, ByVal row As DataRow, ByVal img As Image) As Object
+        Using picture As New PictureFieldControl
+            picture.Feed(Guid.Parse(colGuid), CType(row.Item("RowGuid"), Guid), CurObjectGuid)
+            picture.myPictureBox.Image = img
+            picture.Save()
+            Return picture.GetImgBytePreview(32, 32)
         End Using
     End Function
 

@@ -327,9 +327,16 @@ Public Class ExchangeTests
             Press(qbInteraction.HotKeysHelper.HotKey2)
         End Using
         Dim rows As DataTable = Stored(ClipsGuid)
+        Dim pictures As New BizSqlHelpers.SqlCeTableHelper(DbManager.DbConnStr, "Attachments", False, True)
+        pictures.FillByParam("AttColGuid", Col("Shot"), True)
         DbManager.LoadDatabase("")
-        Using shot As Image = DocListView.StreamConvertHelper.BytesToImage(CType(rows.Rows(0)(Col("Shot").ToString), Byte()))
+        ' The picture is kept where the entry form reads it, with a small preview in the row.
+        Assert.Equal(rows.Rows(0)("RowGuid"), pictures.DataTable.Rows(0)("AttRowGuid"))
+        Using shot As Image = DocListView.StreamConvertHelper.BytesToImage(CType(pictures.DataTable.Rows(0)("AttContentBytes"), Byte()))
             Assert.Equal(New Size(55, 35), shot.Size)
+        End Using
+        Using preview As Image = DocListView.StreamConvertHelper.BytesToImage(CType(rows.Rows(0)(Col("Shot").ToString), Byte()))
+            Assert.Equal(New Size(32, 32), preview.Size)
         End Using
     End Sub
 
