@@ -22,12 +22,4 @@ Public Class RecentTileControlHost
     Private Sub Tile_Click(ByVal sender As Object, ByVal e As EventArgs)
         CommonFunctionsHelper.PerformItemClick(Me)
     End Sub
-
-    ''' <summary>
-    ''' Mono's host disposes its control even when it is finalized, off the UI thread, where that
-    ''' fails and ends the program; so only an explicit Dispose disposes the tile.
-    ''' </summary>
-    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
-        If disposing Then MyBase.Dispose(disposing)
-    End Sub
 End Class
