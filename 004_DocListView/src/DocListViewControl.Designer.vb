@@ -253,13 +253,13 @@ Partial Class DocListViewControl
     Friend WithEvents myFlowLayoutPanel As System.Windows.Forms.FlowLayoutPanel
     Friend WithEvents ToolStripMenu As System.Windows.Forms.ToolStrip
     Friend WithEvents PanelBed As System.Windows.Forms.Panel
-    Friend WithEvents tsbtnAdd As System.Windows.Forms.ToolStripButton
+    Protected Friend WithEvents tsbtnAdd As System.Windows.Forms.ToolStripButton
     Friend WithEvents tsbtnZoom5 As System.Windows.Forms.ToolStripButton
     Friend WithEvents tsbtnZoom4 As System.Windows.Forms.ToolStripButton
     Friend WithEvents tsbtnZoom3 As System.Windows.Forms.ToolStripButton
     Friend WithEvents tsbtnZoom2 As System.Windows.Forms.ToolStripButton
     Friend WithEvents tsbtnZoom1 As System.Windows.Forms.ToolStripButton
-    Friend WithEvents tsbtnX As System.Windows.Forms.ToolStripButton
+    Protected Friend WithEvents tsbtnX As System.Windows.Forms.ToolStripButton
     Friend WithEvents tsbtnDownload As System.Windows.Forms.ToolStripButton
     Public WithEvents tslblFieldName As System.Windows.Forms.ToolStripLabel
     Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer

@@ -15,7 +15,21 @@ Public Class AttachmentsFieldControl
     Public fModified As Boolean
     Public fWidthPer As Integer
     Public fHint As String
-    Public fReadOnly As Boolean
+    Private b_fReadOnly As Boolean
+    ''' <summary>
+    ''' A read-only field takes no files and deletes none; its files can still be downloaded and
+    ''' zoomed.
+    ''' </summary>
+    Public Property fReadOnly As Boolean
+        Get
+            Return b_fReadOnly
+        End Get
+        Set(value As Boolean)
+            b_fReadOnly = value
+            Me.tsbtnAdd.Enabled = Not value
+            Me.tsbtnX.Enabled = Not value
+        End Set
+    End Property
 
     Public mySqlDataHelper As SqlCeDataHelper
 

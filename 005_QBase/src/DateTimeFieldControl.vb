@@ -10,7 +10,19 @@ Public Class DateTimeFieldControl
     Public fWidthPer As Integer
     Public fHint As String
     Public fFormat As String = "dd/MM/yy"
-    Public fReadOnly As Boolean
+    Private b_fReadOnly As Boolean
+    ''' <summary>
+    ''' A read-only date cannot be picked.
+    ''' </summary>
+    Public Property fReadOnly As Boolean
+        Get
+            Return b_fReadOnly
+        End Get
+        Set(value As Boolean)
+            b_fReadOnly = value
+            myDateTimePicker.Enabled = Not value
+        End Set
+    End Property
     Private nfi As NumberFormatInfo = New System.Globalization.CultureInfo("en-US", False).NumberFormat
     Private b_value As DateTime = Nothing
     ''' <summary>

@@ -24,7 +24,19 @@ Partial Public Class LinkedEntriesFieldControl
     Public fLinkedList As Guid
     Public fLinkedColumn As Guid
     Public fLinkedView As Guid
-    Public fReadOnly As Boolean
+    Private b_fReadOnly As Boolean
+    ''' <summary>
+    ''' A read-only field offers no selector for other entries.
+    ''' </summary>
+    Public Property fReadOnly As Boolean
+        Get
+            Return b_fReadOnly
+        End Get
+        Set(value As Boolean)
+            b_fReadOnly = value
+            Me.MyGridPanel.tsbtnAdd.Enabled = Not value
+        End Set
+    End Property
 
     Private myParentRowGuid As Guid
 

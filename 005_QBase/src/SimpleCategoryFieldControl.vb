@@ -14,7 +14,19 @@ Public Class SimpleCategoryFieldControl
     Public fWidthPer As Integer
     Public fHint As String
     Public fLinkedList As Guid
-    Public fReadOnly As Boolean
+    Private b_fReadOnly As Boolean
+    ''' <summary>
+    ''' A read-only category cannot be chosen, as in the older twin.
+    ''' </summary>
+    Public Property fReadOnly As Boolean
+        Get
+            Return b_fReadOnly
+        End Get
+        Set(value As Boolean)
+            b_fReadOnly = value
+            myComboBox.Enabled = Not value
+        End Set
+    End Property
 
     Private b_value As Guid = Nothing
     Public Property Value() As Guid
