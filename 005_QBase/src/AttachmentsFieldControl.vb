@@ -59,7 +59,8 @@ Public Class AttachmentsFieldControl
     End Sub
 
     Private Sub PictureFieldControl_Load(sender As System.Object, e As System.EventArgs) Handles Me.Load
-
+        ' The strip's label names the field, as the caption does on the other fields.
+        Me.FieldText = Me.fName
     End Sub
 
     Public Sub Feed(ByVal colGuid As Guid, ByVal rowGuid As Guid)

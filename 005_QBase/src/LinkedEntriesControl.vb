@@ -12,6 +12,9 @@ Public Class LinkedEntriesControl
     Private Sub LinkedEntriesGridPanel_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ToolStripMenu.RenderMode = ToolStripRenderMode.System
+        ' Mono paints a strip with a Transparent BackColor black; the control's own colour looks the
+        ' same on .NET.
+        ToolStripMenu.BackColor = Me.BackColor
         ToolStripBottom.Renderer = MyRenderer2
         MyRenderer2.FieldBackColor = Me.BackColor
     End Sub
@@ -21,7 +24,8 @@ Public Class LinkedEntriesControl
     ''' </summary>
     Public Sub Initialize(ByVal myOwner As LinkedEntriesFieldControl)
         Me.myOwner = myOwner
-        Me.tslblFieldName.Text = myOwner.myLabel.Text
+        ' The owner's caption is still its designer text here; its field name is already set.
+        Me.tslblFieldName.Text = myOwner.fName
 
         Me.tslblFieldName.ForeColor = My.Settings.ThemeOutlineColor
         Me.MyCellLinksData = New CellLinksData(DbManager.DbConnStr)

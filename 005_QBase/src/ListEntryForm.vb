@@ -631,7 +631,9 @@ Public Class ListEntryForm
                         .fHint = cir.Item("ColHint").ToString
                     End If
                     If Information.IsDBNull(cir.Item("ColDateTimeFormat")) Then
-                        .fFormat = ""
+                        ' The grid's format for a column with none: an empty custom format shows
+                        ' no date at all.
+                        .fFormat = "dd/MM/yyyy"
                     Else
                         .fFormat = cir.Item("ColDateTimeFormat").ToString
                     End If
