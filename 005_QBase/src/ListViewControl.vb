@@ -377,10 +377,10 @@ Public Class ListViewControl
 
     ''' <summary>
     ''' Works out the calculated columns, row colours and icons and the sub-list summaries, then
-    ''' applies the view's sort and the free filter. Rows that came in unchanged are left unchanged,
-    ''' so the values worked out here are not sent back to the database as edits. The grid is bound
-    ''' again at the end: Mono's grid does not bind its columns to a table that reaches the
-    ''' BindingSource after the grid was bound to it.
+    ''' applies the view's sort and the free filter. Rows that came in unchanged are left unchanged
+    ''' by the values worked out here, which are not in the database; the summaries are. The grid
+    ''' is bound again at the end: Mono's grid does not bind its columns to a table that reaches
+    ''' the BindingSource after the grid was bound to it.
     ''' </summary>
     Private Sub AfterLoad()
         Dim clean As New List(Of DataRow)
@@ -390,11 +390,12 @@ Public Class ListViewControl
             If dr.RowState = DataRowState.Unchanged Then clean.Add(dr)
             ComputeRow(dr)
         Next
-        For Each h As SubListColumnHelper In SubListHelpers
-            h.Load()
-        Next
         For Each dr As DataRow In clean
             dr.AcceptChanges()
+        Next
+        ' The sub-list summaries are columns of the table, kept as changes (see SaveRow).
+        For Each h As SubListColumnHelper In SubListHelpers
+            h.Load()
         Next
         Binding.RaiseListChangedEvents = True
         EvaluateFormatting()
@@ -543,10 +544,12 @@ Public Class ListViewControl
         If dr Is Nothing Then Exit Sub
         Dim wasUnchanged As Boolean = (dr.RowState = DataRowState.Unchanged)
         ComputeRow(dr)
+        If wasUnchanged Then dr.AcceptChanges()
+        ' A sub-list summary is a column of the table: a new one goes to the database with the row,
+        ' or the row's next update no longer finds the row it read.
         For Each h As SubListColumnHelper In SubListHelpers
             h.Load(rowGuid)
         Next
-        If wasUnchanged Then dr.AcceptChanges()
         If persist Then MyEngine.myTableHelper.Update()
         EvaluateFormatting()
         MyDGV.Invalidate()
