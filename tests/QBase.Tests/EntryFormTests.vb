@@ -394,4 +394,37 @@ Public Class EntryFormTests
         Assert.Equal({"beta.bin"}, StoredFiles("Files", Db.Box).Select(Function(r) CStr(r("AttFileName"))))
     End Sub
 
+    <Fact>
+    Public Sub NextInTheDialogSavesTheShownEntryBeforeMovingOn()
+        Dim lvc As ListViewControl = OpenList(Db.Things)
+        Dim first As Guid = CType(lvc.MyDGV.Rows(0).Cells(ListEngine.RowGuidColName).Value, Guid)
+        SelectEntry(lvc, first)
+        Dim names As New List(Of String)
+        Using New DialogAnswerer(Sub(f)
+                                     Dim name As TextBox = Inner(Of TextBox)(Field(f, "Name"))
+                                     names.Add(name.Text)
+                                     Inner(Of TextBox)(Field(f, "Qty")).Text = "5"
+                                     PressButton(f, "Next >>")
+                                     names.Add(name.Text)
+                                     PressButton(f, "Cancel")
+                                 End Sub)
+            lvc.EditRecord()
+        End Using
+        Assert.NotEqual(names(0), names(1))
+        Assert.Equal(5, Stored(Db.Things, first, "Qty"))
+    End Sub
+
+    <Fact>
+    Public Sub ANoteEmptiedInThePaneLeavesNothingStored()
+        SelectEntry(OpenList(Db.Things), Db.Bag)
+        Dim p As ListEntryForm = PaneOf()
+        Dim rtb As RichTextBox = Inner(Of RichTextBox)(Field(p, "Notes"))
+        For Each text As String In {"a short note", ""}
+            Press(StripItem(p, "tsbtnEditMode"))
+            rtb.Text = text
+            Press(StripItem(p, "tsbtnAcceptChanges"))
+            Assert.Equal(If(text = "", 0, 1), StoredFiles("Notes", Db.Bag).Length)
+        Next
+    End Sub
+
 End Class
