@@ -16,4 +16,13 @@ Public Class RichTextEditor
         Me.MyRTB.ReadOnly = Me.MyRichTextFieldCtrl IsNot Nothing AndAlso Me.MyRichTextFieldCtrl.fReadOnly
     End Sub
 
+    ''' <summary>
+    ''' Under Mono a click in the note after another dialog has closed (a picture chosen, say) left
+    ''' the keys with the control that had them, this editor being a form inside the entry form; the
+    ''' click takes the focus, as it does on .NET.
+    ''' </summary>
+    Private Sub MyRTB_MouseDown(sender As Object, e As MouseEventArgs) Handles MyRTB.MouseDown
+        If Not Me.MyRTB.Focused Then Me.MyRTB.Focus()
+    End Sub
+
 End Class
