@@ -235,6 +235,11 @@ Public Class StartTests
             w.tsbtnSettings.PerformClick()
         End Using
         Assert.Equal(Not autoLoad, Settings.AppAutoLoadLastDb)
+        ' What the next start reads back: the saved settings, their unchanged defaults included.
+        Settings.Save()
+        Settings.Reload()
+        Assert.Equal(Not autoLoad, Settings.AppAutoLoadLastDb)
+        Assert.Equal(Color.DimGray.ToArgb, Settings.ThemeOutlineColor.ToArgb)
         Settings.AppAutoLoadLastDb = autoLoad
         Assert.Equal("Insert", Settings.HotKey1KeyCode)
         Assert.IsType(Of Byte())(ReloadedRecent(db)("Image"))
