@@ -15,6 +15,26 @@ Friend Class CommonFunctionsHelper
             .Invoke(item.Owner, New Object() {New ToolStripItemClickedEventArgs(item)})
     End Sub
 
+    ''' <summary>
+    ''' A combo cell bound to a data source stores the ValueMember value of the chosen item and shows
+    ''' its DisplayMember text on .NET; Mono's stores the text and shows the value. These two turn the
+    ''' one into the other where Mono left it, and do nothing on .NET.
+    ''' </summary>
+    Friend Shared Sub ComboCellStoreItemValue(ByVal cell As DataGridViewCell)
+        Dim cb As DataGridViewComboBoxCell = TryCast(cell, DataGridViewComboBoxCell)
+        If cb Is Nothing OrElse cb.DataSource Is Nothing OrElse Not TypeOf cb.Value Is String Then Exit Sub
+        For Each drv As DataRowView In CType(cb.DataSource, IList)
+            If drv(cb.DisplayMember).ToString = cb.Value.ToString Then cb.Value = drv(cb.ValueMember) : Exit Sub
+        Next
+    End Sub
+    Friend Shared Sub ComboCellShowItemText(ByVal cell As DataGridViewCell, ByVal e As DataGridViewCellFormattingEventArgs)
+        Dim cb As DataGridViewComboBoxCell = TryCast(cell, DataGridViewComboBoxCell)
+        If cb Is Nothing OrElse cb.DataSource Is Nothing OrElse e.Value Is Nothing OrElse TypeOf e.Value Is String Then Exit Sub
+        For Each drv As DataRowView In CType(cb.DataSource, IList)
+            If drv(cb.ValueMember).Equals(e.Value) Then e.Value = drv(cb.DisplayMember).ToString : e.FormattingApplied = True : Exit Sub
+        Next
+    End Sub
+
 #Region "Opens or starts a file in its associated application"
 
     ''' <summary>

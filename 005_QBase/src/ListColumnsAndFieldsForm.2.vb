@@ -234,6 +234,9 @@ Partial Public Class ListColumnsAndFieldsForm
                         ' text cell.
                         MsgBox("Matrix error")
                 End Select
+                ' Mono's cell indexer inserts the new value cell instead of replacing the old one:
+                ' the old one, pushed to the right, is dropped so each cell stays under its column.
+                If dgvFieldProperties.Rows(i).Cells.Count > dgvFieldProperties.Columns.Count Then dgvFieldProperties.Rows(i).Cells.RemoveAt(PropertyValue.Index + 1)
 
                 If isBoldFett Then dgvFieldProperties.Item(PropertyValue.Name, i).Style.Font = New Font(dgvFieldProperties.Font, FontStyle.Bold)
                 dgvFieldProperties.Item(PropertyValue.Name, i).ReadOnly = isLocked 'cannot be locked before the value is set as it is ignored silently
@@ -366,6 +369,9 @@ Partial Public Class ListColumnsAndFieldsForm
         LabelHelp.Text = ""
         ' Commits any pending cell edit before the page and its tree are rebuilt.
         dgvFieldProperties.EndEdit()
+        ' Mono's Nodes.Clear selects each next node while it removes the selected one, which would
+        ' load the old page's node for the new page; with no selection it selects none.
+        TreeViewExtColumns.SelectedNode = Nothing
 
         Select Case e.ClickedItem.Name
             Case tsbtnStyleGeneral.Name

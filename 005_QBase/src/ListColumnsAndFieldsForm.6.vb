@@ -281,6 +281,7 @@ Partial Public Class ListColumnsAndFieldsForm
 
     Private Sub MyDGVFieldProperties_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvFieldProperties.CellEndEdit
         dgvFieldProperties(e.ColumnIndex, e.RowIndex).ErrorText = ""
+        CommonFunctionsHelper.ComboCellStoreItemValue(dgvFieldProperties(e.ColumnIndex, e.RowIndex))
         ' The FieldViewOnCardGuid row is not saved here. Every other property row is saved when
         ' its cell leaves edit mode.
         If GetPropertyKeyOfPropertyRow(e.RowIndex) <> "FieldViewOnCardGuid" Then SavePropertyCellChange(dgvFieldProperties(e.ColumnIndex, e.RowIndex))

@@ -171,6 +171,7 @@ Partial Public Class ListColumnsAndFieldsForm
     ''' Color.Empty, so the row falls back to the grid's style.
     ''' </summary>
     Private Sub dgvFieldProperties_CellFormatting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellFormattingEventArgs) Handles dgvFieldProperties.CellFormatting
+        CommonFunctionsHelper.ComboCellShowItemText(dgvFieldProperties(e.ColumnIndex, e.RowIndex), e)
         If dgvFieldProperties(Me.PropertyValue.Name, e.RowIndex).ErrorText = "" Then
             dgvFieldProperties.Rows(e.RowIndex).DefaultCellStyle.BackColor = Nothing
         Else
@@ -306,6 +307,9 @@ Partial Public Class ListColumnsAndFieldsForm
     End Sub
 
     Private Sub dgvFieldProperties_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgvFieldProperties.SelectionChanged
+        ' Mono's Rows.Add selects the new row before it sets its values, so the rows are read only
+        ' once PreparePropertiesGrid is done and EventLock cleared.
+        If EventLock Then Exit Sub
         ' Help text is shown only when exactly one property row is selected.
         If dgvFieldProperties.SelectedRows.Count = 1 Then
             Dim dr As DataGridViewRow = dgvFieldProperties.SelectedRows(0)

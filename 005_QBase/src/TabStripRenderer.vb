@@ -53,7 +53,7 @@ Public Class TabStripRenderer
     Private ActiveTabBoundsRight As Integer
 
     Public Sub New(ByVal myowner As TabStrip)
-        MyOwner = myowner
+        Me.MyOwner = myowner
         ' Turns off the base professional renderer's rounded strip corners, since the shapes here
         ' are drawn by hand.
         Me.RoundedEdges = False

@@ -237,6 +237,8 @@ Public Class ViewSettingsForm
                     cbCell.DisplayStyle = DataGridViewComboBoxDisplayStyle.DropDownButton
                     cbCell.DisplayStyleForCurrentCellOnly = True
                     Me.dgvFilter.Item(Me.FilterValue.Name, rowIndex) = cbCell
+                    ' Mono's cell indexer inserts the new cell; the old one it pushed aside is dropped.
+                    If dgvFilter.Rows(rowIndex).Cells.Count > dgvFilter.Columns.Count Then dgvFilter.Rows(rowIndex).Cells.RemoveAt(FilterValue.Index + 1)
                     Dim GuidValue As Guid
                     Guid.TryParse(Values, GuidValue)
                     ' The value is cleared before the item list is bound, so the new data source
@@ -883,6 +885,7 @@ Public Class ViewSettingsForm
     End Function
 
     Private Sub dgvFilter_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvFilter.CellEndEdit
+        CommonFunctionsHelper.ComboCellStoreItemValue(dgvFilter(e.ColumnIndex, e.RowIndex))
 
         ' DontWant to change the rowvalue. Just to store a personal preference.
         ' So not using with Me.dgvFilter.BeginEdit(false)
@@ -904,6 +907,10 @@ Public Class ViewSettingsForm
 
     End Sub
 
+
+    Private Sub dgvFilter_CellFormatting(ByVal sender As Object, ByVal e As DataGridViewCellFormattingEventArgs) Handles dgvFilter.CellFormatting
+        CommonFunctionsHelper.ComboCellShowItemText(dgvFilter(e.ColumnIndex, e.RowIndex), e)
+    End Sub
 
     Private Sub dgvFilter_EditingControlShowing(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles dgvFilter.EditingControlShowing
 
@@ -998,6 +1005,8 @@ Public Class ViewSettingsForm
                     cbCell.DisplayStyle = DataGridViewComboBoxDisplayStyle.DropDownButton
                     cbCell.DisplayStyleForCurrentCellOnly = True
                     Me.dgvFilter.Item(Me.FilterValue.Name, e.RowIndex) = cbCell
+                    ' Mono's cell indexer inserts the new cell; the old one it pushed aside is dropped.
+                    If dgvFilter.Rows(e.RowIndex).Cells.Count > dgvFilter.Columns.Count Then dgvFilter.Rows(e.RowIndex).Cells.RemoveAt(FilterValue.Index + 1)
                     cbCell.Value = Nothing
                     RefreshCategoryDropDown(cbCell, CatListGuid)
                 End If
@@ -1005,6 +1014,8 @@ Public Class ViewSettingsForm
                 If TypeOf (Me.dgvFilter(Me.FilterValue.Name, e.RowIndex)) IsNot DataGridViewTextBoxCell Then
                     Dim tbCell As New DataGridViewTextBoxCell
                     Me.dgvFilter.Item(Me.FilterValue.Name, e.RowIndex) = tbCell
+                    ' Mono's cell indexer inserts the new cell; the old one it pushed aside is dropped.
+                    If dgvFilter.Rows(e.RowIndex).Cells.Count > dgvFilter.Columns.Count Then dgvFilter.Rows(e.RowIndex).Cells.RemoveAt(FilterValue.Index + 1)
                 End If
             End If
 
