@@ -508,6 +508,9 @@ NEXTLOOP:
 
         AppVars.CatsDataChanged = True
 
+        ' A name edit still open in the row goes with it: validated on removal, it would save
+        ' the deleted row again.
+        cellEdited = False
         ' The row is removed before renumbering, so the indices close the gap.
         Me.MyDGV.Rows.RemoveAt(rowIx)
 

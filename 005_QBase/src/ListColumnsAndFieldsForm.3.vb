@@ -117,10 +117,6 @@ Partial Public Class ListColumnsAndFieldsForm
             Else
                 LoadProperties(CurNodeGuid)
             End If
-            ' Mono's grid stays scrolled to where the last node's rows were, which hides the first
-            ' rows of this one, so the first shown row is made current, which scrolls to it.
-            Dim firstShown As Integer = dgvFieldProperties.Rows.GetFirstRow(DataGridViewElementStates.Visible)
-            If firstShown >= 0 Then dgvFieldProperties.CurrentCell = dgvFieldProperties(PropertyName.Index, firstShown)
         End If
     End Sub
 

@@ -408,7 +408,7 @@ Partial Public Class ListColumnsAndFieldsForm
 
                             Case "ColParentList"
                                 'is a combobox
-                                propValueCell.Value = GetListName(foundDr(propName))
+                                propValueCell.Value = GetListName(foundDr(propName).ToString)
                                 propValueCell.Tag = foundDr(propName)
 
                             Case "ColFont"

@@ -252,6 +252,23 @@ Partial Public Class ListColumnsAndFieldsForm
     End Sub
 #End Region
 
+#Region "OnCardComboMovesTheField"
+    ''' <summary>
+    ''' Choosing another card in the On Card combo moves the selected field to the end of that card;
+    ''' the order state saves its card and order, as the arrow buttons do.
+    ''' </summary>
+    Private Sub dgvCbOnCardEditingControl_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgvCbOnCardEditingControl.SelectionChangeCommitted
+        Dim fieldNode As TreeNode = TreeViewExtColumns.SelectedNode
+        If fieldNode Is Nothing OrElse fieldNode.Level = 0 OrElse dgvCbOnCardEditingControl.SelectedValue Is Nothing Then Exit Sub
+        Dim cardNode As TreeNode = TreeViewExtColumns.Nodes(dgvCbOnCardEditingControl.SelectedValue.ToString)
+        If cardNode Is Nothing OrElse cardNode Is fieldNode.Parent Then Exit Sub
+        fieldNode.Remove()
+        cardNode.Nodes.Add(fieldNode)
+        SaveFieldAndCardOrderState()
+        TreeViewExtColumns.SelectedNode = fieldNode
+    End Sub
+#End Region
+
 
 #Region "FontChanged"
 
