@@ -12,7 +12,10 @@ Public Class DesignerTests
         Public ReadOnly Folder As String = NewFolder()
 
         Public Sub New()
-            TestSupport.MainWindow()
+            Dim w As MainWindow = TestSupport.MainWindow()
+            ' Mono finalizes the never closed main window when the tests' domain unloads, after the
+            ' display connection is gone, and its shown controls fail then; it is closed first.
+            AddHandler AppDomain.CurrentDomain.DomainUnload, Sub() w.Invoke(Sub() w.Dispose())
             AppDataHelper.Initialize()
             FileScreensEngine.FeedRecent()
             Dim dbPath As String = Path.Combine(Folder, "Designer.qbd")
@@ -36,6 +39,13 @@ Public Class DesignerTests
 
         Public Sub Dispose() Implements IDisposable.Dispose
             DbManager.LoadDatabase("")
+            ' Back on the File ribbon, as a start leaves it; and the forms and controls the jobs
+            ' left to the collector are finalized while the display is still there: Mono's
+            ' finalizers fail once the tests' domain unloads without it.
+            Dim w As MainWindow = TestSupport.MainWindow()
+            w.SwitchMainPanel(w.tsbtnFile)
+            GC.Collect()
+            GC.WaitForPendingFinalizers()
         End Sub
     End Class
 
@@ -154,7 +164,7 @@ Public Class DesignerTests
         Dim listGuid As Guid = NewList("Orders")
         Design(Sub(f)
                    For Each item As ToolStripItem In {f.tsmiText, f.tsmiInt4, f.tsmiMoney, f.tsmiNote, f.tsmiDateTime, f.tsmiLink,
-                                                       f.tsmiCategory, f.tsmiImage, f.tsmiCheckBox, f.tsmiAttachments, f.tsmiId}
+                                                       f.tsmiCategory, f.tsmiImage, f.tsmiCheckBox, f.tsmiAttachments, f.tsmiId, f.tsmiCalculation}
                        ClickItem(item)
                    Next
                    SelectNode(f, "New Text Column")
@@ -178,7 +188,7 @@ Public Class DesignerTests
                End Sub)
 
         Dim cols As DataRow() = Stored("ColInfo", "ColListGuid", listGuid)
-        Assert.Equal({1, 2, 3, 4, 5, 8, 10, 11, 12, 14, 15}, cols.Select(Function(r) CInt(r("ColType"))).OrderBy(Function(t) t))
+        Assert.Equal({1, 2, 3, 4, 5, 8, 10, 11, 12, 13, 14, 15}, cols.Select(Function(r) CInt(r("ColType"))).OrderBy(Function(t) t))
         Assert.Equal("High|Low", cols.First(Function(r) r("ColName").ToString = "Title")("ColValidationStr"))
         Assert.Equal(String.Format("[{0}] * 2", ColGuid(listGuid, "New Integer Column")),
                      cols.First(Function(r) r("ColName").ToString = "New Number Column")("ColFormula"))
@@ -348,6 +358,7 @@ Public Class DesignerTests
                    Pick(f.tsddbtnAddField, "New Category Column")
                    PressButton(f, "OK")
                End Sub)
+        LoadedList()
         Dim offered As String() = Nothing
         Using New DialogAnswerer(Sub(d)
                                      Dim cb As ComboBox = AllControls(d).OfType(Of SimpleCategoryFieldControl).Single.myComboBox
