@@ -41,7 +41,7 @@ Partial Public Class ListColumnsAndFieldsForm
         DecPointStr = TreeData.GetDbParamAsString("DecimalPoint")
         ' Mono makes the form's BindingContext when a combo first asks for it, and re-binding the
         ' grid then ends the edit that combo was opened for; it is made here beforehand.
-        If Me.BindingContext Is Nothing Then Exit Sub
+        Me.BindingContext = New BindingContext
 
         '------------------------------------------
 
