@@ -171,6 +171,7 @@ Partial Public Class ListColumnsAndFieldsForm
     ''' Color.Empty, so the row falls back to the grid's style.
     ''' </summary>
     Private Sub dgvFieldProperties_CellFormatting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellFormattingEventArgs) Handles dgvFieldProperties.CellFormatting
+        CommonFunctionsHelper.ComboCellShowItemText(dgvFieldProperties(e.ColumnIndex, e.RowIndex), e)
         If dgvFieldProperties(Me.PropertyValue.Name, e.RowIndex).ErrorText = "" Then
             dgvFieldProperties.Rows(e.RowIndex).DefaultCellStyle.BackColor = Nothing
         Else
@@ -251,6 +252,23 @@ Partial Public Class ListColumnsAndFieldsForm
     End Sub
 #End Region
 
+#Region "OnCardComboMovesTheField"
+    ''' <summary>
+    ''' Choosing another card in the On Card combo moves the selected field to the end of that card;
+    ''' the order state saves its card and order, as the arrow buttons do.
+    ''' </summary>
+    Private Sub dgvCbOnCardEditingControl_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgvCbOnCardEditingControl.SelectionChangeCommitted
+        Dim fieldNode As TreeNode = TreeViewExtColumns.SelectedNode
+        If fieldNode Is Nothing OrElse fieldNode.Level = 0 OrElse dgvCbOnCardEditingControl.SelectedValue Is Nothing Then Exit Sub
+        Dim cardNode As TreeNode = TreeViewExtColumns.Nodes(dgvCbOnCardEditingControl.SelectedValue.ToString)
+        If cardNode Is Nothing OrElse cardNode Is fieldNode.Parent Then Exit Sub
+        fieldNode.Remove()
+        cardNode.Nodes.Add(fieldNode)
+        SaveFieldAndCardOrderState()
+        TreeViewExtColumns.SelectedNode = fieldNode
+    End Sub
+#End Region
+
 
 #Region "FontChanged"
 
@@ -306,6 +324,9 @@ Partial Public Class ListColumnsAndFieldsForm
     End Sub
 
     Private Sub dgvFieldProperties_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgvFieldProperties.SelectionChanged
+        ' Mono's Rows.Add selects the new row before it sets its values, so the rows are read only
+        ' once PreparePropertiesGrid is done and EventLock cleared.
+        If EventLock Then Exit Sub
         ' Help text is shown only when exactly one property row is selected.
         If dgvFieldProperties.SelectedRows.Count = 1 Then
             Dim dr As DataGridViewRow = dgvFieldProperties.SelectedRows(0)
