@@ -604,7 +604,9 @@ NEXTLOOP:
 
     End Sub
 
-    Private Sub MyDGV_CellValidated(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles MyDGV.CellValidated
+    ' Runs at CellEndEdit, not CellValidated: Mono raises CellValidated before it commits the
+    ' typed text to the cell; Mono and .NET have both committed it by CellEndEdit.
+    Private Sub MyDGV_CellValidated(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles MyDGV.CellEndEdit
 
         If cellEdited Then
             ' Cleared before saving, so each user edit is saved once.

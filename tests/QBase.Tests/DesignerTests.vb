@@ -288,13 +288,12 @@ Public Class DesignerTests
         Assert.True(e.CellStyle.Font.Bold)
     End Sub
 
-    ''' <summary>Adds a category item through the ribbon, names it and leaves its cell.</summary>
+    ''' <summary>Adds a category item through the ribbon, types its name into the edit the ribbon
+    ''' opened and presses Return, which the grid handles as a dialog key.</summary>
     Private Sub AddCatItem(ByVal name As String)
-        Dim c As CategoriesControl = w.MyCategoriesCtrl
         ClickItem(w.Ribbons.tsbtnAddCatItem)
-        c.MyDGV.EditingControl.Text = name
-        c.MyDGV.EndEdit()
-        c.MyDGV.CurrentCell = c.MyDGV(c.CatItemColorImg.Index, c.MyDGV.CurrentCell.RowIndex)
+        w.MyCategoriesCtrl.MyDGV.EditingControl.Text = name
+        GetType(DataGridView).GetMethod("ProcessDialogKey", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(w.MyCategoriesCtrl.MyDGV, {Keys.Enter})
     End Sub
 
     Private Sub SelectCatItem(ByVal name As String)
@@ -311,6 +310,7 @@ Public Class DesignerTests
         For Each n As String In {"Open", "Done", "Later", "Spare"}
             AddCatItem(n)
         Next
+        Assert.Equal({"Open", "Done", "Later", "Spare"}, Stored("CategoriesAndChecklists", "CatListGUID", catListGuid).OrderBy(Function(r) CInt(r("CatItemOrder"))).Select(Function(r) r("CatItemName").ToString))
         SelectCatItem("Open")
         ' Mono's colour dialog: a click on its red swatch, then OK.
         Using New DialogAnswerer(Sub(cd)
