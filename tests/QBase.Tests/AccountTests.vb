@@ -13,12 +13,8 @@ Public Class AccountTests
 
     Public Sub New()
         w = TestSupport.MainWindow()
-        AppDataHelper.Initialize()
-        FileScreensEngine.FeedRecent()
         dbPath = Path.Combine(NewFolder(), "Accounts.qbd")
-        Using New DialogAnswerer(Sub(d) ChooseFile(d, dbPath))
-            DbManager.CreateDbFile(QBase.My.Resources.Empty_Database, True)
-        End Using
+        CreateDatabase(dbPath)
         Assert.True(DbManager.LoadDatabase(dbPath))
         ClickItem(w.Ribbons.tsmiAddList)
         Dim listNode As TreeNode = w.TreeViewExtObjects.SelectedNode

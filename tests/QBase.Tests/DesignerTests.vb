@@ -12,16 +12,9 @@ Public Class DesignerTests
         Public ReadOnly Folder As String = NewFolder()
 
         Public Sub New()
-            Dim w As MainWindow = TestSupport.MainWindow()
-            ' Mono finalizes the never closed main window when the tests' domain unloads, after the
-            ' display connection is gone, and its shown controls fail then; it is closed first.
-            AddHandler AppDomain.CurrentDomain.DomainUnload, Sub() w.Invoke(Sub() w.Dispose())
-            AppDataHelper.Initialize()
-            FileScreensEngine.FeedRecent()
+            TestSupport.MainWindow()
             Dim dbPath As String = Path.Combine(Folder, "Designer.qbd")
-            Using New DialogAnswerer(Sub(d) ChooseFile(d, dbPath))
-                DbManager.CreateDbFile(QBase.My.Resources.Empty_Database, True)
-            End Using
+            CreateDatabase(dbPath)
             DbManager.LoadDatabase(dbPath)
         End Sub
 

@@ -21,12 +21,8 @@ Public Class EntryFormTests
 
         Public Sub New()
             Dim w As MainWindow = TestSupport.MainWindow()
-            AppDataHelper.Initialize()
-            FileScreensEngine.FeedRecent()
             DbPath = Path.Combine(NewFolder(), "Fields.qbd")
-            Using New DialogAnswerer(Sub(d) ChooseFile(d, DbPath))
-                DbManager.CreateDbFile(QBase.My.Resources.Empty_Database, True)
-            End Using
+            CreateDatabase(DbPath)
             DbManager.LoadDatabase(DbPath)
             ObjectTreeEngine.AddCatList()
             w.TreeViewExtObjects.SelectedNode.EndEdit(True)

@@ -10,14 +10,9 @@ Public Class ExchangeTests
     Private Shared ReadOnly Template As String = MakeTemplate()
 
     Private Shared Function MakeTemplate() As String
-        ' As at the program's start: the user's data set up, then the recent files read from it.
-        AppDataHelper.Initialize()
         TestSupport.MainWindow()
-        FileScreensEngine.FeedRecent()
         Dim file As String = Path.Combine(NewFolder(), "exchange.qbd")
-        Using New DialogAnswerer(Sub(d) ChooseFile(d, file))
-            DbManager.CreateDbFile("", True)
-        End Using
+        CreateDatabase(file)
         DbManager.LoadDatabase(file)
         BooksGuid = AddList("Title:1", "Pages:2", "Price:3", "Published:10", "Read:12", "Notes:4", "Twice:13")
         ClipsGuid = AddList("Shot:11")

@@ -21,12 +21,7 @@ Public Class ListGridTests
 
         Public Sub New()
             Dim w As MainWindow = TestSupport.MainWindow()
-            ' As a first start does: the user's settings database, then the recent files read from it.
-            AppDataHelper.Initialize()
-            FileScreensEngine.FeedRecent()
-            Using New DialogAnswerer(Sub(d) ChooseFile(d, DbPath))
-                DbManager.CreateDbFile(QBase.My.Resources.Empty_Database, True)
-            End Using
+            CreateDatabase(DbPath)
             DbManager.LoadDatabase(DbPath)
             ObjectTreeEngine.AddCatList()
             w.TreeViewExtObjects.SelectedNode.EndEdit(True)

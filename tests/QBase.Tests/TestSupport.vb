@@ -30,6 +30,18 @@ Public Module TestSupport
     End Function
 
     ''' <summary>
+    ''' Makes a database at file through the program's Create path, its save dialog answered, after
+    ''' the user's data folder is set up and the recent files read from it, as a start does.
+    ''' </summary>
+    Public Sub CreateDatabase(file As String)
+        AppDataHelper.Initialize()
+        FileScreensEngine.FeedRecent()
+        Using New DialogAnswerer(Sub(d) ChooseFile(d, file))
+            DbManager.CreateDbFile(QBase.My.Resources.Empty_Database, True)
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' A fresh folder under the system's temporary folder.
     ''' </summary>
     Public Function NewFolder() As String

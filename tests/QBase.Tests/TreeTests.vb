@@ -10,12 +10,8 @@ Public Class TreeTests
 
     Public Sub New()
         w = TestSupport.MainWindow()
-        AppDataHelper.Initialize()
-        FileScreensEngine.FeedRecent()
         dbPath = Path.Combine(NewFolder(), "Trees.qbd")
-        Using New DialogAnswerer(Sub(d) ChooseFile(d, dbPath))
-            DbManager.CreateDbFile(QBase.My.Resources.Empty_Database, True)
-        End Using
+        CreateDatabase(dbPath)
         Assert.True(DbManager.LoadDatabase(dbPath))
     End Sub
 
