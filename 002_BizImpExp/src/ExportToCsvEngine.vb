@@ -47,7 +47,7 @@ Public Class ExportToCsvEngine
         End With
         ColInfo.Add(name, newCol)
     End Sub
-    Public Function DoExport() As Boolean
+    Public Sub DoExport()
         Using SaveDlg As New System.Windows.Forms.SaveFileDialog
             With SaveDlg
                 .InitialDirectory = My.Computer.FileSystem.SpecialDirectories.MyDocuments
@@ -59,7 +59,7 @@ Public Class ExportToCsvEngine
                 .AddExtension = True
                 .OverwritePrompt = True
                 ' Cancelling returns before the owner is disabled, so nothing is written.
-                If .ShowDialog = DialogResult.OK Then filePath = .FileName Else Return False
+                If .ShowDialog = DialogResult.OK Then filePath = .FileName Else Exit Sub
             End With
         End Using
         ' The owner stays disabled until the export ends. ExportToFile catches its own
@@ -80,12 +80,11 @@ Public Class ExportToCsvEngine
         End With
         ' Lets the progress form paint before the export blocks the UI thread.
         Application.DoEvents()
-        Dim exported As Boolean = ExportToFile(dtSource, filePath)
+        ExportToFile(dtSource, filePath)
         progressBar.Close()
         myOwner.Enabled = True
         OpenNotepadProcess(filePath)
-        Return exported
-    End Function
+    End Sub
     Private Function ExportToFile(ByRef DT As DataTable, filePath As String) As Boolean
         If ColInfo.Count > 0 Then CustomColumnsMode = True Else CustomColumnsMode = False
         Dim types() As Type = {Type.GetType("System.String"), Type.GetType("System.Int32"), Type.GetType("System.Decimal"), Type.GetType("System.DateTime"), Type.GetType("System.Boolean")}

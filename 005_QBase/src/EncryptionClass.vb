@@ -1,13 +1,14 @@
 ''' <summary>
-''' The program's own secrets: the password its database files are created and opened with, and
-''' the string that licence keys are checked against (LicKeyHelper).
+''' Where the program keeps its hidden strings: the database password and the string that licence
+''' keys are checked against (LicKeyHelper). Those strings are not in these files. The string made
+''' here is new at each start, so no key can be made against it and every key is refused; the
+''' password is empty, as the database files here carry none.
 ''' </summary>
 Friend Class EncryptionClass
-    Private Const DbPswd As String = "a90dd1c2f4ae36d18ee5f772"
-    Private Const SStr As String = "5bd23a1caf5cde8a29aa06746187e5dc"
+    Private Shared ReadOnly SStr As String = Guid.NewGuid.ToString("N")
 
     Friend Shared Function getPswd() As String
-        Return DbPswd
+        Return String.Empty
     End Function
 
     Friend Shared Function getSStr() As String

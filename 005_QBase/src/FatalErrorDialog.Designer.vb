@@ -21,7 +21,6 @@ Partial Class FatalErrorDialog
         Me.lblMessage = New System.Windows.Forms.Label()
         Me.tbDetails = New System.Windows.Forms.TextBox()
         Me.Panel1 = New System.Windows.Forms.Panel()
-        Me.btnCopy = New System.Windows.Forms.Button()
         Me.btnContinue = New System.Windows.Forms.Button()
         Me.btnClose = New System.Windows.Forms.Button()
         Me.Panel1.SuspendLayout()
@@ -48,21 +47,12 @@ Partial Class FatalErrorDialog
         'Panel1
         '
         Me.Panel1.BackColor = System.Drawing.Color.WhiteSmoke
-        Me.Panel1.Controls.Add(Me.btnCopy)
         Me.Panel1.Controls.Add(Me.btnContinue)
         Me.Panel1.Controls.Add(Me.btnClose)
         Me.Panel1.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.Panel1.Name = "Panel1"
         Me.Panel1.Size = New System.Drawing.Size(484, 49)
         Me.Panel1.TabIndex = 2
-        '
-        'btnCopy
-        '
-        Me.btnCopy.Location = New System.Drawing.Point(8, 11)
-        Me.btnCopy.Name = "btnCopy"
-        Me.btnCopy.Size = New System.Drawing.Size(90, 27)
-        Me.btnCopy.TabIndex = 0
-        Me.btnCopy.Text = "Copy"
         '
         'btnContinue
         '
@@ -106,7 +96,6 @@ Partial Class FatalErrorDialog
     Friend WithEvents lblMessage As System.Windows.Forms.Label
     Friend WithEvents tbDetails As System.Windows.Forms.TextBox
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
-    Friend WithEvents btnCopy As System.Windows.Forms.Button
     Friend WithEvents btnContinue As System.Windows.Forms.Button
     Friend WithEvents btnClose As System.Windows.Forms.Button
 End Class

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Reports an error that ends the program: its message and details, which can be copied.
+''' Reports an error that ends the program: its message and details, which can be selected and copied.
 ''' </summary>
 Public Class FatalErrorDialog
 
@@ -14,9 +14,5 @@ Public Class FatalErrorDialog
         btnContinue.Visible = canContinue
         Return Me.ShowDialog()
     End Function
-
-    Private Sub btnCopy_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCopy.Click
-        Clipboard.SetText(tbDetails.Text)
-    End Sub
 
 End Class

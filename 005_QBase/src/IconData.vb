@@ -4,7 +4,6 @@
 ''' </summary>
 Public Class IconData
 
-    Public Shared MyConnStr As String
     Private Shared thUserIcons As BizSqlHelpers.SqlCeTableHelper
     Public Shared dtUserIcons As DataTable
 
@@ -13,7 +12,6 @@ Public Class IconData
     ''' instance.
     ''' </summary>
     Public Sub New(connStr As String)
-        MyConnStr = connStr
         thUserIcons = New BizSqlHelpers.SqlCeTableHelper(connStr, "UserIcons", False, Not AppVars.PowerMode)
         dtUserIcons = thUserIcons.DataTable
         ' Rows.Find and Rows.Contains look icons up by IconKey.

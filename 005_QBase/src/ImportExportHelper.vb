@@ -84,7 +84,7 @@ Public Class ImportExportHelper
                                                     colrow("ColName").ToString)
             End If
         Next colrow
-        Return ExportCsvEngine.DoExport()
+        ExportCsvEngine.DoExport()
     End Function
 
     ''' <summary>

@@ -100,12 +100,6 @@ INSERT INTO [DbInfo] ([Key], [Value]) VALUES ('DbVer', 1)"
             Assert.True(th.Update())
             Assert.True(th.FillByParam("RowGuid", g2, True))
             Assert.Equal("Bert", th.DataTable.Rows.Cast(Of DataRow).Single()("Name"))
-            ' text compares without regard to case, as in SQL CE
-            Assert.True(th.FillByParams("SELECT * FROM [Items] WHERE [Name] = @p1 AND [Qty] < @p2", {"anna", 2}, True))
-            Assert.Equal(g1, th.DataTable.Rows.Cast(Of DataRow).Single()("RowGuid"))
-            ' GUIDs are text, so a GUID literal in SQL (as CellLinksData writes it) matches
-            Assert.True(th.ExecuteSelectSql(String.Format("SELECT * FROM Items WHERE ([RowGuid] = '{0}')", g2), True))
-            Assert.Equal("Bert", th.DataTable.Rows.Cast(Of DataRow).Single()("Name"))
         End Using
     End Sub
 

@@ -196,24 +196,27 @@ Public Class ExchangeTests
     Public Sub CsvExport_WritesTheListsRowsAndItsCalculatedColumn()
         OpenBooks(Dune, Emma)
         Dim csv As String = Path.Combine(NewFolder(), "out.csv")
-        Dim exported As Boolean
         Using New DialogAnswerer(Sub(d) ChooseFile(d, csv))
-            exported = ImportExportHelper.ExportCsv()
+            ImportExportHelper.ExportCsv()
         End Using
         DbManager.LoadDatabase("")
         Dim lines As String() = IO.File.ReadAllLines(csv)
-        Assert.True(exported)
         Assert.Equal("Title, Pages, Price, Published, Read, Twice", lines(0))
         Assert.Equal({"Dune, 412, 9.99, 1965/08/01 00:00, 1, 824", "Emma: a novel, , 5.5, 2015/12/23 00:00, 0, "}, lines.Skip(1).OrderBy(Function(l) l))
     End Sub
 
     <Fact>
-    Public Sub CsvExport_Cancelled_WritesNothingAndSaysSo()
+    Public Sub CsvExport_Cancelled_WritesNothing()
         OpenBooks(Dune)
-        Using New DialogAnswerer(Sub(d) PressButton(d, "Cancel"))
-            Assert.False(ImportExportHelper.ExportCsv())
+        Dim csv As String = Path.Combine(NewFolder(), "out.csv")
+        Using New DialogAnswerer(Sub(d)
+                                     AllControls(d).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = csv
+                                     PressButton(d, "Cancel")
+                                 End Sub)
+            ImportExportHelper.ExportCsv()
         End Using
         DbManager.LoadDatabase("")
+        Assert.False(IO.File.Exists(csv))
     End Sub
 
     <Fact>

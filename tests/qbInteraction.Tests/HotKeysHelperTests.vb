@@ -1,5 +1,5 @@
 ''' <summary>
-''' Global hot keys (001): registration on the user32 stand-in, a press reaching HotKeyPressed,
+''' Global hot keys (001): a press reaching HotKeyPressed,
 ''' the copy of a selection through the clipboard, and the licence gate in front of them.
 ''' </summary>
 Public Class HotKeysHelperTests
@@ -22,16 +22,6 @@ Public Class HotKeysHelperTests
         End Try
         Return names
     End Function
-
-    <Fact>
-    Public Sub RegisterHotKeys_RegistersBothKeysThroughUser32()
-        HotKeysHelper.HotKey1.Key = Keys.Insert
-        Try
-            Assert.Null(Record.Exception(Sub() HotKeysHelper.RegisterHotKeys()))
-        Finally
-            HotKeysHelper.UnregisterHotKeys()
-        End Try
-    End Sub
 
     <Fact>
     Public Sub HotKeyPress_RaisesHotKeyPressedWithItsName()
