@@ -24,6 +24,10 @@ Public Module TestSupport
             ' Disposed before the test domain unloads: left to the finalizers, Mono's tool strip
             ' hosts dispose their controls off the UI thread, which throws and ends the run.
             AddHandler AppDomain.CurrentDomain.DomainUnload, Sub() w.Dispose()
+            ' The program has one main window; a test that ends it (a fatal error's Application.Exit
+            ' disposes every form) leaves the next test a new one. The old one's WithEvents hot keys
+            ' would still take the Shared HotKeyPressed, so it lets go of them when disposed.
+            AddHandler w.Disposed, Sub() w.hotkeys = Nothing
         End If
         Application.DoEvents()
         Return w
