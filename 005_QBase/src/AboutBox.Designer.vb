@@ -23,6 +23,7 @@ Partial Class AboutBox
         Me.lblCopyright = New System.Windows.Forms.Label()
         Me.lblEdition = New System.Windows.Forms.Label()
         Me.btnOK = New System.Windows.Forms.Button()
+        Me.btnRegistration = New System.Windows.Forms.Button()
         Me.SuspendLayout()
         '
         'lblProductName
@@ -63,6 +64,14 @@ Partial Class AboutBox
         Me.btnOK.TabIndex = 4
         Me.btnOK.Text = "OK"
         '
+        'btnRegistration
+        '
+        Me.btnRegistration.Location = New System.Drawing.Point(14, 130)
+        Me.btnRegistration.Name = "btnRegistration"
+        Me.btnRegistration.Size = New System.Drawing.Size(110, 27)
+        Me.btnRegistration.TabIndex = 5
+        Me.btnRegistration.Text = "Registration..."
+        '
         'AboutBox
         '
         Me.AcceptButton = Me.btnOK
@@ -75,6 +84,7 @@ Partial Class AboutBox
         Me.Controls.Add(Me.lblCopyright)
         Me.Controls.Add(Me.lblEdition)
         Me.Controls.Add(Me.btnOK)
+        Me.Controls.Add(Me.btnRegistration)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.MaximizeBox = False
         Me.MinimizeBox = False
@@ -89,4 +99,5 @@ Partial Class AboutBox
     Friend WithEvents lblCopyright As System.Windows.Forms.Label
     Friend WithEvents lblEdition As System.Windows.Forms.Label
     Friend WithEvents btnOK As System.Windows.Forms.Button
+    Friend WithEvents btnRegistration As System.Windows.Forms.Button
 End Class

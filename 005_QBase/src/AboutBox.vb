@@ -11,4 +11,14 @@ Public NotInheritable Class AboutBox
         lblEdition.Text = String.Format("{0} edition", AppVars.AppEdition.ToString)
     End Sub
 
+    ''' <summary>
+    ''' The edition, licence holder and expiry, where a key can be entered.
+    ''' </summary>
+    Private Sub btnRegistration_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRegistration.Click
+        RegistrationInfoForm.ShowDialog(Me)
+        ' After a key change the main window closes for the restart, which Mono refuses while this
+        ' box keeps it disabled; the box closes first.
+        If AppVars.AppRestarting Then Me.Close()
+    End Sub
+
 End Class

@@ -23,10 +23,10 @@ Public Class ListSearchEngine
 
     ''' <summary>
     ''' Called with no argument, it keeps the previous SearchText, so the completion handler can
-    ''' rerun the last search.
+    ''' rerun the last search. The parameter hides the field of the same name, hence Me.
     ''' </summary>
     Public Sub BeginSearchAsync(Optional searchText As String = "|||")
-        If searchText <> "|||" Then SearchText = searchText
+        If searchText <> "|||" Then Me.SearchText = searchText
         'Turn on progress bar
         With MainWindow.tsProgressBar
             .Visible = True

@@ -498,6 +498,8 @@ Public Class ListViewControl
             Dim col As DataGridViewColumn = (From c As DataGridViewColumn In MyDGV.Columns
                                              Where c.Visible AndAlso Not c.ReadOnly Order By c.DisplayIndex).FirstOrDefault
             If col IsNot Nothing AndAlso MyDGV.CurrentRow IsNot Nothing Then
+                ' The grid takes the focus, so what the user types next goes into the new cell.
+                MyDGV.Focus()
                 MyDGV.CurrentCell = MyDGV(col.Index, MyDGV.CurrentRow.Index)
                 MyDGV.BeginEdit(True)
             End If

@@ -544,6 +544,8 @@ Public Class RibbonsControl
         Dim tsb As ToolStripItem = e.ClickedItem
         If tsb.Name = tsbtnAbout.Name Then
             AboutBox.ShowDialog(Me)
+            ' A key changed from the About box restarts the program once the box has closed.
+            If AppVars.AppRestarting Then MainWindow.Close()
         End If
     End Sub
 
@@ -632,26 +634,29 @@ Public Class RibbonsControl
 
     ''' <summary>
     ''' Setting the placeholder makes TextChanged skip filtering, so the filter has to be cleared
-    ''' explicitly here.
+    ''' explicitly here. Each clear button clears the search box beside it (HOME's, or VIEW's).
     ''' </summary>
-    Private Sub tsbtnClear_Click(sender As Object, e As EventArgs) Handles tsbtnClear.Click
-        tsTextBoxFind.Text = tsTextBoxFind.Tag.ToString
+    Private Sub tsbtnClear_Click(sender As Object, e As EventArgs) Handles tsbtnClear.Click, tsbtnClear2.Click
+        Dim box As ToolStripTextBox = If(sender Is tsbtnClear2, tsTextBoxFind2, tsTextBoxFind)
+        box.Text = box.Tag.ToString
         MainWindow.MyListViewCtrl.SetFreeFilter("")
     End Sub
 
-    Private Sub tsTextBoxFind_Enter(sender As Object, e As EventArgs) Handles tsTextBoxFind.Enter
+    Private Sub tsTextBoxFind_Enter(sender As Object, e As EventArgs) Handles tsTextBoxFind.Enter, tsTextBoxFind2.Enter
+        Dim box As ToolStripTextBox = CType(sender, ToolStripTextBox)
         ' Only the placeholder is cleared on entry; a real search term stays so it can be edited.
-        If tsTextBoxFind.Text = tsTextBoxFind.Tag.ToString Then
-            tsTextBoxFind.Text = ""
+        If box.Text = box.Tag.ToString Then
+            box.Text = ""
         End If
         AppInEditMode = True
     End Sub
 
-    Private Sub tsTextBoxFind_Leave(sender As Object, e As EventArgs) Handles tsTextBoxFind.Leave
+    Private Sub tsTextBoxFind_Leave(sender As Object, e As EventArgs) Handles tsTextBoxFind.Leave, tsTextBoxFind2.Leave
+        Dim box As ToolStripTextBox = CType(sender, ToolStripTextBox)
         ' Restoring the placeholder raises TextChanged, which ignores it. The empty filter was
         ' already applied when the text became empty.
-        If tsTextBoxFind.Text = "" Then
-            tsTextBoxFind.Text = tsTextBoxFind.Tag.ToString
+        If box.Text = "" Then
+            box.Text = box.Tag.ToString
         End If
         AppInEditMode = False
     End Sub
@@ -662,11 +667,12 @@ Public Class RibbonsControl
     ''' filter, so restoring it on Leave or Clear leaves the current filter alone. Typing text equal
     ''' to the placeholder is also not sent.
     ''' </summary>
-    Private Sub tsTextBoxFind_TextChanged(sender As Object, e As EventArgs) Handles tsTextBoxFind.TextChanged
-        If tsTextBoxFind.Tag IsNot Nothing Then
+    Private Sub tsTextBoxFind_TextChanged(sender As Object, e As EventArgs) Handles tsTextBoxFind.TextChanged, tsTextBoxFind2.TextChanged
+        Dim box As ToolStripTextBox = CType(sender, ToolStripTextBox)
+        If box.Tag IsNot Nothing Then
             MainWindow.tsslStatus.Text = "Ready"
-            If tsTextBoxFind.Text <> tsTextBoxFind.Tag.ToString Then
-                MainWindow.MyListViewCtrl.SetFreeFilter(tsTextBoxFind.Text)
+            If box.Text <> box.Tag.ToString Then
+                MainWindow.MyListViewCtrl.SetFreeFilter(box.Text)
             End If
         End If
     End Sub

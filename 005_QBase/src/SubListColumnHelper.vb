@@ -222,8 +222,9 @@ Public Class SubListColumnHelper
                 Dim cir As DataRow = dtColInfoSource.Rows.Find(cvir("ColGuid"))
 
                 ' Null values and hidden columns add nothing. Column types other than the four
-                ' below are left out of the summary.
-                If Not IsDBNull(SubEntryDR(cir("ColGuid").ToString)) Then
+                ' below are left out of the summary, those without a table column (Calculation,
+                ' links, attachments) before their value is read.
+                If dtSource.Columns.Contains(cir("ColGuid").ToString) AndAlso Not IsDBNull(SubEntryDR(cir("ColGuid").ToString)) Then
                     If Not IsDBNull(cvir("ColViewVisibleYN")) Then
                         If CType(cvir("ColViewVisibleYN"), Boolean) Then
                             Select Case CType(cir("ColType"), ColTypesEnum)

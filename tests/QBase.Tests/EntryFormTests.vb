@@ -17,7 +17,7 @@ Public Class EntryFormTests
         Public ReadOnly DbPath As String
         Public ReadOnly Things, Parts, Red, Blue As Guid
         Public ReadOnly Col As New Dictionary(Of String, Guid)
-        Public ReadOnly Box As Guid = Guid.NewGuid, Bag As Guid = Guid.NewGuid, Bolt As Guid = Guid.NewGuid
+        Public ReadOnly Box As Guid = Guid.NewGuid, Bag As Guid = Guid.NewGuid, Bolt As Guid = Guid.NewGuid, Nut As Guid = Guid.NewGuid
 
         Public Sub New()
             Dim w As MainWindow = TestSupport.MainWindow()
@@ -60,6 +60,7 @@ Public Class EntryFormTests
             Using th As New BizSqlHelpers.SqlCeTableHelper(cs, Parts.ToString, False, True)
                 th.LoadDataTableSchema()
                 th.DataTable.Rows.Add(Bolt, "bolt")
+                th.DataTable.Rows.Add(Nut, "nut")
                 th.Update()
             End Using
             Using th As New BizSqlHelpers.SqlCeTableHelper(cs, Things.ToString, False, True)
@@ -95,7 +96,8 @@ Public Class EntryFormTests
 
         ''' <summary>
         ''' One card of the list's default view holding the fields, each on its own line, with the
-        ''' sizes the designer gives a new field; the grid shows the same columns.
+        ''' sizes the designer gives a new field; the grid shows the same columns. A linked-entries
+        ''' field summarises its entries through the linked list's default view.
         ''' </summary>
         Private Sub AddFields(ByVal listGuid As Guid, ByVal names As String())
             Dim cs As String = DbManager.DbConnStr
@@ -110,7 +112,8 @@ Public Class EntryFormTests
                 For i As Integer = 0 To names.Length - 1
                     ld.dtColViewInfo.Rows.Add(Col(names(i)), listGuid, listGuid, i, 90, True, False, False, Nothing)
                     Dim tall As Boolean = {"Notes", "Files", "PartsUsed", "UsedIn"}.Contains(names(i))
-                    th.DataTable.Rows.Add(Col(names(i)), listGuid, listGuid, card, i, True, True, False, 0, 100, If(tall, 200, 50), 0, Nothing)
+                    th.DataTable.Rows.Add(Col(names(i)), listGuid, listGuid, card, i, True, True, False, 0, 100, If(tall, 200, 50), 0,
+                                          If(names(i) = "PartsUsed", CObj(Parts), Nothing))
                 Next
                 th.Update()
             End Using
@@ -322,26 +325,37 @@ Public Class EntryFormTests
     End Sub
 
     ''' <summary>
-    ''' Adds the bolt from the selector's list of all parts, with its add button, and confirms.
+    ''' Adds the bolt and the nut from the selector's list of all parts, with their add buttons, and confirms.
     ''' </summary>
-    Private Sub PickBolt(ByVal s As Form)
-        Dim offered As ListViewControl = Loaded(AllControls(s).OfType(Of ListViewControl)().First(Function(l) l.Mode = ListViewControl.ModeEnum.SelectorBottom))
-        Dim ix As Integer = offered.MyDGV.Rows.Cast(Of DataGridViewRow)().First(Function(r) Db.Bolt.Equals(r.Cells(ListEngine.RowGuidColName).Value)).Index
-        GetType(DataGridView).GetMethod("OnCellClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(offered.MyDGV, {New DataGridViewCellEventArgs(offered.MyDGV.Columns("SelectorBtn").Index, ix)})
+    Private Sub PickBoltAndNut(ByVal s As Form)
+        Dim panes As ListViewControl() = AllControls(s).OfType(Of ListViewControl)().Select(AddressOf Loaded).ToArray
+        Dim offered As ListViewControl = panes.First(Function(l) l.Mode = ListViewControl.ModeEnum.SelectorBottom)
+        For Each part As Guid In {Db.Bolt, Db.Nut}
+            Dim ix As Integer = offered.MyDGV.Rows.Cast(Of DataGridViewRow)().First(Function(r) part.Equals(r.Cells(ListEngine.RowGuidColName).Value)).Index
+            GetType(DataGridView).GetMethod("OnCellClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(offered.MyDGV, {New DataGridViewCellEventArgs(offered.MyDGV.Columns("SelectorBtn").Index, ix)})
+            ' The top pane takes the entry in a load of its own.
+            Array.ForEach(panes, Sub(p) Loaded(p))
+        Next
         PressButton(s, "OK")
     End Sub
 
+    ''' <summary>
+    ''' The parts' view shows their linked-list field, which has no table column; the summary leaves
+    ''' it out.
+    ''' </summary>
     <Fact>
-    Public Sub AnEntryPickedInTheSelectorShowsInTheOtherListsLinkedListField()
-        SelectEntry(OpenList(Db.Things), Db.Bag)
+    Public Sub EntriesPickedInTheSelectorAreCountedAndShowInTheOtherListsLinkedListField()
+        Dim things As ListViewControl = OpenList(Db.Things)
+        SelectEntry(things, Db.Bag)
         Using New DialogAnswerer(Sub(f)
-                                     Using New DialogAnswerer(AddressOf PickBolt)
+                                     Using New DialogAnswerer(AddressOf PickBoltAndNut)
                                          Press(StripItem(Field(f, "PartsUsed"), "tsbtnAdd"))
                                      End Using
                                      PressButton(f, "OK")
                                  End Sub)
             TestSupport.MainWindow().MyListViewCtrl.EditRecord()
         End Using
+        Assert.Equal("(2 entries)", things.MyEngine.myDataTable.Rows.Find(Db.Bag)(Db.Col("PartsUsed").ToString))
         SelectEntry(OpenList(Db.Parts), Db.Bolt)
         Dim usedIn As ListViewControl = Loaded(Inner(Of ListViewControl)(Field(PaneOf(), "UsedIn")))
         Assert.Equal({"bag"}, usedIn.MyDGV.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(Db.Col("Name").ToString).Value)).ToArray)

@@ -213,7 +213,11 @@ Public Class ListGridTests
                                  End Sub)
             ClickItem(w.Ribbons.tsbtnAddItem)
         End Using
+        ' The list was chosen in the object tree, which keeps the focus until Add Row.
+        w.TreeViewExtObjects.Focus()
         ClickItem(w.Ribbons.tsbtnAddRow)
+        ' What the user types next goes into the new row's first cell.
+        Assert.True(lvc.MyDGV.EditingControl.Focused)
         lvc.MyDGV.EditingControl.Text = "fig"
         lvc.MyDGV.CurrentCell = lvc.MyDGV(Db.Col("Qty").ToString, lvc.MyDGV.CurrentRow.Index)
         lvc.MyDGV.BeginEdit(True)
@@ -291,6 +295,12 @@ Public Class ListGridTests
         Dim lvc As ListViewControl = OpenList(Db.ItemsGuid)
         w.Ribbons.tsTextBoxFind.Text = "APPL"
         Assert.Equal({"apple"}, Shown(lvc, "Name"))
+        ' The search engine's worker, after its delay, adds no entry whose note lacks the word.
+        Dim searched As Date = Now.AddSeconds(10)
+        Do
+            Pump(50)
+        Loop Until w.tsslStatus.Text = "Ready" OrElse Now > searched
+        Assert.Equal({"apple"}, Shown(lvc, "Name"))
         ' A word in a note only is found by the search engine's worker, after its delay.
         w.Ribbons.tsTextBoxFind.Text = "sweet"
         Dim until As Date = Now.AddSeconds(10)
@@ -299,6 +309,11 @@ Public Class ListGridTests
         Loop Until Shown(lvc, "Name").Length > 0 OrElse Now > until
         Assert.Equal({"pear"}, Shown(lvc, "Name"))
         w.Ribbons.tsbtnClear.PerformClick()
+        Assert.Contains("apple", Shown(lvc, "Name"))
+        ' The VIEW ribbon's box and clear button work as HOME's.
+        w.Ribbons.tsTextBoxFind2.Text = "PEA"
+        Assert.Equal({"pear"}, Shown(lvc, "Name"))
+        w.Ribbons.tsbtnClear2.PerformClick()
         Assert.Contains("apple", Shown(lvc, "Name"))
     End Sub
 

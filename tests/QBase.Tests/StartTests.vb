@@ -258,16 +258,37 @@ Public Class StartTests
         Assert.True(qbInteraction.HotKeysHelper.HotKey2.KeyModCtrl)
     End Sub
 
+    ''' <summary>
+    ''' HELP › About, its Registration button, Change Licence Key, a wrong key typed and refused.
+    ''' </summary>
     <Fact>
-    Public Sub AboutShowsTheFreeEdition()
+    Public Sub AboutShowsTheFreeEditionAndOpensTheRegistrationWhichRefusesAWrongKey()
         Dim edition As String = Nothing
+        Dim keptOpen As Boolean
         Using New DialogAnswerer(Sub(d)
                                      edition = CType(d, AboutBox).lblEdition.Text
+                                     Using New DialogAnswerer(Sub(info)
+                                                                  Using New DialogAnswerer(Sub(r)
+                                                                                               CType(r, RegistrationForm).tbKey.Text = "VVVVV-VVVVV-VVVVV-VVVVV-VVVV"
+                                                                                               Using New DialogAnswerer()
+                                                                                                   PressButton(r, "OK")
+                                                                                               End Using
+                                                                                               keptOpen = r.Visible
+                                                                                               PressButton(r, "Cancel")
+                                                                                           End Sub)
+                                                                      PressButton(info, "Change Licence Key")
+                                                                  End Using
+                                                                  PressButton(info, "Close")
+                                                              End Sub)
+                                         PressButton(d, "Registration...")
+                                     End Using
                                      d.Close()
                                  End Sub)
             ClickItem(w.Ribbons.tsbtnAbout)
         End Using
         Assert.Equal("Free edition", edition)
+        Assert.True(keptOpen)
+        Assert.Equal(AppVars.AppEditionEnum.Free, AppVars.AppEdition)
     End Sub
 
     <Fact>
@@ -340,22 +361,46 @@ Public Class StartTests
         Assert.True(w.tsbtnDesign.Visible)
     End Sub
 
+    ''' <summary>
+    ''' An error inside a dialog reaches the fatal error dialog through the application framework
+    ''' (its OnUnhandledException, as for an error in a click); after Close the program's main loop,
+    ''' run on the framework's context around a stand-in main form, ends.
+    ''' </summary>
     <Fact>
-    Public Sub UnhandledErrorShowsTheFatalErrorDialogAndEndsTheProgram()
+    Public Sub AnErrorInsideADialogShowsTheFatalErrorDialogAndEndsTheProgram()
         Dim message As String = Nothing
         Dim canGoOn As Boolean = True
-        Dim e As New Microsoft.VisualBasic.ApplicationServices.UnhandledExceptionEventArgs(False, New InvalidOperationException("Broken on purpose"))
-        Using New DialogAnswerer(Sub(d)
-                                     Dim f As FatalErrorDialog = CType(d, FatalErrorDialog)
-                                     message = f.lblMessage.Text
-                                     canGoOn = f.btnContinue.Visible
-                                     PressButton(f, "Close")
-                                 End Sub)
-            RaiseAppEvent("MyApplication_UnhandledException", e)
+        Dim stuck As Boolean
+        Dim app As QBase.My.MyApplication = QBase.My.MyProject.Application
+        Dim e As New Microsoft.VisualBasic.ApplicationServices.UnhandledExceptionEventArgs(True, New IndexOutOfRangeException("Cannot find column 0"))
+        Using main As New Form, dialog As New Form, watchdog As New Timer With {.Interval = 10000}
+            ' Ends a loop left running, so the test does not wait forever.
+            AddHandler watchdog.Tick, Sub()
+                                          stuck = True
+                                          watchdog.Stop()
+                                          app.ApplicationContext.MainForm = Nothing
+                                          Application.ExitThread()
+                                      End Sub
+            AddHandler main.Shown, Sub() dialog.ShowDialog(main)
+            Using New DialogAnswerer(Sub(d)
+                                         Using New DialogAnswerer(Sub(f)
+                                                                      message = CType(f, FatalErrorDialog).lblMessage.Text
+                                                                      canGoOn = CType(f, FatalErrorDialog).btnContinue.Visible
+                                                                      PressButton(f, "Close")
+                                                                  End Sub)
+                                             GetType(ApplicationServices.WindowsFormsApplicationBase).GetMethod("OnUnhandledException", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(app, {e})
+                                         End Using
+                                     End Sub)
+                app.ApplicationContext.MainForm = main
+                watchdog.Start()
+                Application.Run(app.ApplicationContext)
+            End Using
         End Using
-        Assert.Contains("Broken on purpose", message)
+        ' The exit closed the program's window too; the tests go on with a new one.
+        TestSupport.MainWindow()
+        Assert.Contains("Cannot find column 0", message)
         Assert.False(canGoOn)
-        Assert.True(e.ExitApplication)
+        Assert.False(stuck)
     End Sub
 
 End Class

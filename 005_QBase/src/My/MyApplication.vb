@@ -128,6 +128,18 @@ Partial Friend Class MyApplication
 
         UnregisterExceptionHandlers()
 
+        AddHandler Windows.Forms.Application.Idle, AddressOf EndMainLoop
+    End Sub
+
+    ''' <summary>
+    ''' Under Mono the Application.Exit that ExitApplication brings posts its quit to the innermost
+    ''' loop's window, which it has just closed, so after an error inside a dialog the main loop kept
+    ''' running. Once the main loop is idle, with no main form left, the quit goes to the loop itself.
+    ''' </summary>
+    Private Sub EndMainLoop(sender As Object, e As EventArgs)
+        RemoveHandler Windows.Forms.Application.Idle, AddressOf EndMainLoop
+        ApplicationContext.MainForm = Nothing
+        Windows.Forms.Application.ExitThread()
     End Sub
 
 End Class
