@@ -42,7 +42,7 @@ Partial Class ListViewControl
         Me.MyDGV.Name = "MyDGV"
         Me.MyDGV.RowHeadersVisible = False
         Me.MyDGV.RowTemplate.Height = 22
-        Me.MyDGV.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
+        Me.MyDGV.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.CellSelect
         Me.MyDGV.Size = New System.Drawing.Size(480, 260)
         Me.MyDGV.TabIndex = 0
         '

@@ -659,6 +659,26 @@ Public Class ListViewControl
     End Sub
 
     ''' <summary>
+    ''' The main window's totals line, shown while the view's Totals Line is on: the aggregates of the
+    ''' selected cells (the grid selects cells, as a sheet does) in the format kept in the label's
+    ''' Tag. Count takes every non-empty shown cell, the others only the numeric ones.
+    ''' </summary>
+    Private Sub MyDGV_SelectionChanged(ByVal sender As Object, ByVal e As EventArgs) Handles MyDGV.SelectionChanged
+        If Mode <> ModeEnum.Main Then Exit Sub
+        Dim lbl As ToolStripStatusLabel = MainWindow.tsslblAggregates
+        ' A grid being replaced or disposed is no longer initialized, and hides the line.
+        lbl.Visible = Initialized AndAlso myViewInfoRow IsNot Nothing AndAlso IsTrue(myViewInfoRow("ViewTotalsYN"))
+        If Not lbl.Visible Then Exit Sub
+        Dim values As List(Of Object) = (From c As DataGridViewCell In MyDGV.SelectedCells
+                                         Where c.Visible AndAlso c.Value IsNot Nothing AndAlso Not IsDBNull(c.Value) AndAlso c.Value.ToString <> "" Select c.Value).ToList
+        Dim nums As List(Of Decimal) = (From v In values Where Type.GetTypeCode(v.GetType) >= TypeCode.SByte AndAlso
+                                        Type.GetTypeCode(v.GetType) <= TypeCode.Decimal Select CDec(v)).ToList
+        Dim numCount As Integer = nums.Count
+        If numCount = 0 Then nums.Add(0)
+        lbl.Text = String.Format(lbl.Tag.ToString, nums.Min, nums.Max, Math.Round(nums.Average, 2), values.Count, numCount, nums.Sum)
+    End Sub
+
+    ''' <summary>
     ''' A cell edited in the grid is saved with its row, once the grid has finished ending the edit,
     ''' since committing it may move the row under the view's sort.
     ''' </summary>

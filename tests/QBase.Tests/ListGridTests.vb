@@ -317,6 +317,34 @@ Public Class ListGridTests
         Assert.Contains("apple", Shown(lvc, "Name"))
     End Sub
 
+    ''' <summary>
+    ''' The status bar's totals line while the view's Totals Line is on: the aggregates of the
+    ''' selected cells, where a text cell counts but adds no number. Off, the line is hidden.
+    ''' </summary>
+    <Fact>
+    Public Sub TheTotalsLineSumsTheSelectedCellsWhileTheViewAsksForIt()
+        Dim view As DataRow = TreeData.dtViewInfo.Rows.Find(Db.ItemsGuid)
+        Dim lvc As ListViewControl = Nothing
+        ' Adds a cell to the selection as a Ctrl+click does.
+        Dim pick As Action(Of String, String) = Sub(col, name) GetType(DataGridView).GetMethod("SetSelectedCellCore", BindingFlags.NonPublic Or BindingFlags.Instance).
+            Invoke(lvc.MyDGV, {lvc.MyDGV.Columns(Db.Col(col).ToString).Index, RowOf(lvc, name), True})
+        view("ViewTotalsYN") = True
+        Try
+            lvc = OpenList(Db.ItemsGuid)
+            lvc.MyDGV.ClearSelection()
+            pick("Qty", "apple")
+            pick("Qty", "pear")
+            pick("Name", "pear")
+            Assert.True(w.tsslblAggregates.Visible)
+            Assert.Equal(String.Format(CStr(w.tsslblAggregates.Tag), 2, 3, 2.5, 3, 2, 5), w.tsslblAggregates.Text)
+        Finally
+            view("ViewTotalsYN") = False
+        End Try
+        lvc = OpenList(Db.ItemsGuid)
+        pick("Qty", "apple")
+        Assert.False(w.tsslblAggregates.Visible)
+    End Sub
+
     <Fact>
     Public Sub CalculatedColumnsMultiplyAndCountDays()
         Dim lvc As ListViewControl = OpenList(Db.ItemsGuid)
