@@ -22,6 +22,8 @@ Public Class LinkedEntriesSelectorForm
     Public Overloads Function ShowDialog(ByVal listGuid As Guid, ByVal prefetchRowGuids() As Guid) As DialogResult
         Me.MyListGuid = listGuid
         Me.MyPreFetchedRowGuids = prefetchRowGuids
+        ' The designer caption holds the place of the linked list's name.
+        Me.tslblCaptionText.Text = String.Format(Me.tslblCaptionText.Text, TreeData.dtListInfo.Rows.Find(listGuid)("ListName"))
         Return MyBase.ShowDialog()
     End Function
 

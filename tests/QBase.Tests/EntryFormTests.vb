@@ -324,12 +324,16 @@ Public Class EntryFormTests
         Assert.Equal({New Size(60, 40), New Size(32, 32)}, {picture.Size, preview.Size})
     End Sub
 
+    ''' <summary>The selector's caption, as PickBoltAndNut saw it.</summary>
+    Private SelectorCaption As String
+
     ''' <summary>
     ''' Adds the bolt and the nut from the selector's list of all parts, with their add buttons, and confirms.
     ''' </summary>
     Private Sub PickBoltAndNut(ByVal s As Form)
         Dim panes As ListViewControl() = AllControls(s).OfType(Of ListViewControl)().Select(AddressOf Loaded).ToArray
         Dim offered As ListViewControl = panes.First(Function(l) l.Mode = ListViewControl.ModeEnum.SelectorBottom)
+        SelectorCaption = CType(s, LinkedEntriesSelectorForm).tslblCaptionText.Text
         For Each part As Guid In {Db.Bolt, Db.Nut}
             Dim ix As Integer = offered.MyDGV.Rows.Cast(Of DataGridViewRow)().First(Function(r) part.Equals(r.Cells(ListEngine.RowGuidColName).Value)).Index
             GetType(DataGridView).GetMethod("OnCellClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(offered.MyDGV, {New DataGridViewCellEventArgs(offered.MyDGV.Columns("SelectorBtn").Index, ix)})
@@ -355,6 +359,7 @@ Public Class EntryFormTests
                                  End Sub)
             TestSupport.MainWindow().MyListViewCtrl.EditRecord()
         End Using
+        Assert.Equal("Linked Entries from: Parts ", SelectorCaption)
         Assert.Equal("(2 entries)", things.MyEngine.myDataTable.Rows.Find(Db.Bag)(Db.Col("PartsUsed").ToString))
         SelectEntry(OpenList(Db.Parts), Db.Bolt)
         Dim usedIn As ListViewControl = Loaded(Inner(Of ListViewControl)(Field(PaneOf(), "UsedIn")))
