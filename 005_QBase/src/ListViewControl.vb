@@ -497,10 +497,11 @@ Public Class ListViewControl
             ' Mono's grid returns Nothing from Columns.GetFirstColumn, so the columns are ordered here.
             Dim col As DataGridViewColumn = (From c As DataGridViewColumn In MyDGV.Columns
                                              Where c.Visible AndAlso Not c.ReadOnly Order By c.DisplayIndex).FirstOrDefault
-            If col IsNot Nothing AndAlso MyDGV.CurrentRow IsNot Nothing Then
+            ' Mono's grid makes the first row of an empty list no current row, so the position is read.
+            If col IsNot Nothing AndAlso Binding.Position >= 0 AndAlso Binding.Position < MyDGV.Rows.Count Then
                 ' The grid takes the focus, so what the user types next goes into the new cell.
                 MyDGV.Focus()
-                MyDGV.CurrentCell = MyDGV(col.Index, MyDGV.CurrentRow.Index)
+                MyDGV.CurrentCell = MyDGV(col.Index, Binding.Position)
                 MyDGV.BeginEdit(True)
             End If
         Else
@@ -542,8 +543,9 @@ Public Class ListViewControl
         If Not Initialized OrElse Not CanChange Then Exit Sub
         MyDGV.EndEdit()
         Dim rowGuids As New List(Of Guid)
-        For Each gr As DataGridViewRow In MyDGV.SelectedRows
-            rowGuids.Add(CType(gr.Cells(ListEngine.RowGuidColName).Value, Guid))
+        ' The grid selects cells: each row that holds one is an entry to delete.
+        For Each rowIx As Integer In (From c As DataGridViewCell In MyDGV.SelectedCells Select c.RowIndex Distinct)
+            rowGuids.Add(CType(MyDGV(ListEngine.RowGuidColName, rowIx).Value, Guid))
         Next
         If rowGuids.Count = 0 AndAlso MyDGV.CurrentRow IsNot Nothing Then rowGuids.Add(CurrentRowGuid())
         If rowGuids.Count = 0 Then Exit Sub

@@ -16,7 +16,7 @@ Public Class ListGridTests
         Implements IDisposable
 
         Public ReadOnly DbPath As String = Path.Combine(NewFolder(), "Items.qbd")
-        Public ReadOnly ItemsGuid, PartsGuid As Guid
+        Public ReadOnly ItemsGuid, PartsGuid, ThingsGuid As Guid
         Public ReadOnly Col As New Dictionary(Of String, Guid)
 
         Public Sub New()
@@ -30,6 +30,8 @@ Public Class ListGridTests
             Insert("CategoriesAndChecklists", {openItem, cats, "Open", 1, Color.White.ToArgb}, {doneItem, cats, "Done", 2, Color.LightGreen.ToArgb})
 
             PartsGuid = AddList("Parts", Sub(r) Return, "Part", ColTypesEnum.Text)
+            ' A list that holds no row yet.
+            ThingsGuid = AddList("Things", Sub(r) Return, "Thing", ColTypesEnum.Text)
             ItemsGuid = AddList("Items",
                 Sub(rows)
                     rows.Find(Col("Status"))("ColLinkedList") = cats
@@ -206,7 +208,15 @@ Public Class ListGridTests
 
     <Fact>
     Public Sub EntriesAddedWithBothButtonsAreThereAfterReopening()
-        Dim lvc As ListViewControl = OpenList(Db.ItemsGuid)
+        ' The first Add Row of an empty list takes what is typed, as the later ones do.
+        Dim lvc As ListViewControl = OpenList(Db.ThingsGuid)
+        w.TreeViewExtObjects.Focus()
+        ClickItem(w.Ribbons.tsbtnAddRow)
+        Assert.True(lvc.MyDGV.EditingControl.Focused)
+        lvc.MyDGV.EditingControl.Text = "bag"
+        lvc.MyDGV.EndEdit()
+        Pump(100)
+        lvc = OpenList(Db.ItemsGuid)
         Using New DialogAnswerer(Sub(f)
                                      Fill(f, "kiwi", 4, 0.5D)
                                      PressButton(f, "OK")
@@ -229,6 +239,7 @@ Public Class ListGridTests
         lvc = OpenList(Db.ItemsGuid)
         Assert.Equal("2.0", Shown(lvc, "Total")(RowOf(lvc, "kiwi")))
         Assert.Equal("2", Shown(lvc, "Qty")(RowOf(lvc, "fig")))
+        Assert.Equal({"bag"}, Shown(OpenList(Db.ThingsGuid), "Thing"))
     End Sub
 
     <Fact>
@@ -252,9 +263,14 @@ Public Class ListGridTests
     Public Sub EditItemChangesAnEntryAndDeleteEntryRemovesIt()
         Dim lvc As ListViewControl = OpenList(Db.ItemsGuid)
         Using New DialogAnswerer(Sub(f)
+                                     Fill(f, "quince", 1, 1D)
+                                     PressButton(f, "OK")
+                                 End Sub,
+                                 Sub(f)
                                      Fill(f, "plum", 1, 1D)
                                      PressButton(f, "OK")
                                  End Sub)
+            ClickItem(w.Ribbons.tsbtnAddItem)
             ClickItem(w.Ribbons.tsbtnAddItem)
         End Using
         Using New DialogAnswerer(Sub(f)
@@ -265,11 +281,17 @@ Public Class ListGridTests
         End Using
         Assert.Equal("6", Shown(lvc, "Total")(RowOf(lvc, "plum")))
         Assert.Equal(6, Stored("plum")(Db.Col("Qty").ToString))
+        ' A cell of each of two rows is selected: both entries go, the others stay.
+        lvc.MyDGV.ClearSelection()
+        lvc.MyDGV(Db.Col("Name").ToString, RowOf(lvc, "plum")).Selected = True
+        lvc.MyDGV(Db.Col("Qty").ToString, RowOf(lvc, "quince")).Selected = True
         Using New DialogAnswerer(Sub(f) PressButton(f, "Yes"))
             ClickItem(w.Ribbons.tsbtnDelItem)
         End Using
-        Assert.Equal(-1, RowOf(lvc, "plum"))
+        Assert.Equal({-1, -1}, {RowOf(lvc, "plum"), RowOf(lvc, "quince")})
         Assert.Null(Stored("plum"))
+        Assert.Null(Stored("quince"))
+        Assert.NotNull(Stored("apple"))
     End Sub
 
     <Fact>
