@@ -83,8 +83,9 @@ End Module
 
 ''' <summary>
 ''' Answers, in turn, the modal dialogs that open while it lives: each expected reply is given the
-''' dialog; a dialog nobody expects is closed, so no test waits on it. Replies run on the UI thread,
-''' from a timer that keeps ticking inside the dialogs' own message loops.
+''' dialog; a dialog nobody expects is closed, so no test waits on it, unless it was open already when
+''' the answerer was made (the reply of another answerer is running in it). Replies run on the UI
+''' thread, from a timer that keeps ticking inside the dialogs' own message loops.
 ''' </summary>
 Public Class DialogAnswerer
     Implements IDisposable
@@ -92,6 +93,7 @@ Public Class DialogAnswerer
     Private WithEvents watch As New Timer With {.Interval = 100}
     Private ReadOnly replies As New Queue(Of Action(Of Form))
     Private ReadOnly answered As New HashSet(Of Form)
+    Private ReadOnly openBefore As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form)())
     ''' <summary>The titles and texts of the dialogs answered, in order.</summary>
     Public ReadOnly Seen As New List(Of String)
 
@@ -108,7 +110,7 @@ Public Class DialogAnswerer
 
     Private Sub watch_Tick(sender As Object, e As EventArgs) Handles watch.Tick
         Dim dlg As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso Not answered.Contains(f))
-        If dlg Is Nothing Then Exit Sub
+        If dlg Is Nothing OrElse (replies.Count = 0 AndAlso openBefore.Contains(dlg)) Then Exit Sub
         answered.Add(dlg)
         Seen.Add(dlg.Text & ": " & String.Join(" ", AllControls(dlg).OfType(Of Label)().Select(Function(l) l.Text)))
         If replies.Count > 0 Then replies.Dequeue()(dlg) Else dlg.Close()
