@@ -22,8 +22,8 @@ Public Class HotKeysForm
   End Sub
 
   Private Sub GrabberForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-    ' The form only provides a window handle for WM_HOTKEY messages, so it is never shown.
-    Me.Hide()
+    ' The form only provides a window handle for WM_HOTKEY messages, so it is hidden once Show has finished.
+    Me.BeginInvoke(New MethodInvoker(AddressOf Me.Hide))
   End Sub
   Public Sub RegisterHotKeys()
     ' Clearing both ids first lets this run again after the key settings change.
