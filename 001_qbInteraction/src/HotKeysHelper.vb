@@ -176,7 +176,7 @@ Public Class HotKeysHelper
             Dim format = DataFormats.GetFormat(DataFormats.Rtf)
             If rtb.CanPaste(format) Then rtb.Paste(format)
             Debug.WriteLine("rtf")
-        ElseIf My.Computer.Clipboard.ContainsText(TextDataFormat.Html) Then
+        ElseIf My.Computer.Clipboard.ContainsText(TextDataFormat.Html) AndAlso rtb.CanPaste(DataFormats.GetFormat(DataFormats.Html)) Then
             Dim format = DataFormats.GetFormat(DataFormats.Html)
             If rtb.CanPaste(format) Then rtb.Paste(format)
             Debug.WriteLine("html")
