@@ -27,6 +27,7 @@ Friend Class PrintScreenForm
     End Sub
 
     Private Sub PrintScreenForm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        g.Dispose()
     End Sub
 
     Private Sub PrintScreenForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
@@ -36,7 +37,7 @@ Friend Class PrintScreenForm
         ' screen copy below.
         Opacity = 0
 
-        If DialogResult = DialogResult.OK Then
+        If DialogResult = DialogResult.OK AndAlso x1 > x0 AndAlso y1 > y0 Then
             ' Save the image. 
             Dim aBitmap As Bitmap = New Bitmap(Screen.PrimaryScreen.Bounds.Width, Screen.PrimaryScreen.Bounds.Height, PixelFormat.Format32bppArgb)
             Dim gr As Graphics = Graphics.FromImage(aBitmap)
@@ -46,11 +47,13 @@ Friend Class PrintScreenForm
             ' screen copy; e.g. 100,50 to 400,250 crops a 300 by 200 area at (100, 50).
             Dim half As Bitmap = aBitmap.Clone(New Rectangle(x0, y0, x1 - x0, y1 - y0), aBitmap.PixelFormat)
 
-            ' Decoding from the PNG bytes gives myImage its own pixels, apart from the bitmaps
-            ' disposed below.
+            ' Copying the image decoded from the PNG bytes gives myImage its own pixels, apart
+            ' from the bitmaps and stream disposed below.
             Dim m As New MemoryStream()
             half.Save(m, ImageFormat.Png)
-            myImage = Image.FromStream(m)
+            Using decoded As Image = Image.FromStream(m)
+                myImage = New Bitmap(decoded)
+            End Using
             m.Dispose()
             m = Nothing
 
@@ -147,7 +150,6 @@ Friend Class PrintScreenForm
         LabelHole.Text = "Drag to move the selection."
         anchorX = e.X
         anchorY = e.Y
-        LabelHole.Location = e.Location
     End Sub
 
     Private Sub LabelHole_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LabelHole.MouseEnter

@@ -1040,9 +1040,11 @@ Public Class MainWindow
         ElseIf e.HotKeyName = "screenCapture" Then 'Note screen capture 
             Dim ImageByteArray() As Byte = {}
             Dim ImageIn As System.Drawing.Image = Nothing
-            If HotKeysHelper.PerformScreenCapture(ImageIn) Then 'ScreenCapture form, replace image, maximized
-                ' Stays an empty array when the capture returns False.
+            If HotKeysHelper.PerformScreenCapture(ImageIn) AndAlso ImageIn IsNot Nothing Then 'ScreenCapture form, replace image, maximized
                 ImageByteArray = StreamConvertHelper.ImageToBytes(ImageIn, System.Drawing.Imaging.ImageFormat.Jpeg)
+            Else
+                ' Escape, or Enter with no area selected, stores nothing.
+                Exit Sub
             End If
             Dim ListGuidB As String = TreeData.GetDbParamAsString(TreeData.DbParamsEnum.HotKey2ListGuid)
             Dim DestinationNodes As TreeNode() = TreeViewExtMain.Nodes.Find(ListGuidB, True)

@@ -314,6 +314,11 @@ Public Class ExchangeTests
     Public Sub HotKey_PutsACapturedRegionIntoTheSecondKeysList()
         OpenBooks()
         SetHotKeys()
+        ' Enter before any area is dragged stores nothing.
+        Using New DialogAnswerer(ClosingOnFailure(Sub(d) GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(d, {New KeyEventArgs(Keys.Enter)})))
+            Press(qbInteraction.HotKeysHelper.HotKey2)
+        End Using
+        Assert.Empty(Stored(ClipsGuid).Rows)
         Using New DialogAnswerer(ClosingOnFailure(Sub(d)
                                      For Each e As Object() In {New Object() {"OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)},
                                                                 New Object() {"OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, 60, 40, 0)},
