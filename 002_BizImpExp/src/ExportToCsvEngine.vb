@@ -65,6 +65,7 @@ Public Class ExportToCsvEngine
         ' The owner stays disabled until the export ends. ExportToFile catches its own
         ' exceptions, so the re-enable below is always reached.
         myOwner.Enabled = False
+        progressBar = New ProgressBar
         With progressBar
             .myProgressBar.Minimum = 0
             ' The bar's Value is only ever set to a row index j, which is at most Count - 1,
@@ -80,10 +81,10 @@ Public Class ExportToCsvEngine
         End With
         ' Lets the progress form paint before the export blocks the UI thread.
         Application.DoEvents()
-        ExportToFile(dtSource, filePath)
+        Dim exported As Boolean = ExportToFile(dtSource, filePath)
         progressBar.Close()
         myOwner.Enabled = True
-        OpenNotepadProcess(filePath)
+        If exported Then OpenNotepadProcess(filePath)
     End Sub
     Private Function ExportToFile(ByRef DT As DataTable, filePath As String) As Boolean
         If ColInfo.Count > 0 Then CustomColumnsMode = True Else CustomColumnsMode = False
@@ -167,7 +168,8 @@ Public Class ExportToCsvEngine
 
         Catch ex As Exception
             ' Errors are only reported here, and the file may hold part of the rows.
-            MsgBox("Export procedure internal error!", MsgBoxStyle.Critical, My.Application.Info.Title)
+            MsgBox("Export procedure internal error!" & vbCrLf & ex.Message, MsgBoxStyle.Critical, My.Application.Info.Title)
+            Return False
 
         Finally
             If Not writer Is Nothing Then
