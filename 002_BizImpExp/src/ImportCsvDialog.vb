@@ -77,6 +77,7 @@ Public Class ImportCsvDialog
         End Get
         Set(value As Boolean)
             b_UILock = value
+            btnOpen.Enabled = Not value
             btnCancel.Enabled = Not value
             btnRefresh.Enabled = Not value
             btnImport.Enabled = Not value
@@ -611,9 +612,12 @@ Public Class ImportCsvDialog
             Exit Sub
         End If
         ' OK comes from btnImport. The target is filled from the last preview while closing. If
-        ' filling throws, the close is cancelled and the form is re-enabled.
+        ' filling throws, the target is restored, the close is cancelled and the form is re-enabled.
         If Me.DialogResult = DialogResult.OK Then
             Me.Enabled = False
+            If progressBar Is Nothing OrElse progressBar.IsDisposed Then
+                progressBar = New ProgressBar
+            End If
             With progressBar
                 .myProgressBar.Minimum = 0
                 .myProgressBar.Maximum = dtPreview.Rows.Count
@@ -625,6 +629,7 @@ Public Class ImportCsvDialog
                 .Show(Me)
             End With
             Application.DoEvents()
+            Dim dtBackup As DataTable = dtTarget.Copy()
             Try
                 ' The indexes follow the order of the ComboBoxMode items.
                 Select Case ComboBoxMode.SelectedIndex
@@ -634,8 +639,11 @@ Public Class ImportCsvDialog
                         Call FillTarget(FillModeEnum.LeaveExistingRowsUnchanged)
                 End Select
             Catch exv As Exception
+                dtTarget.Clear()
+                dtTarget.Merge(dtBackup)
                 e.Cancel = True
                 Me.Enabled = True
+                MsgBox("Import failed: " & exv.Message, MsgBoxStyle.Exclamation, My.Application.Info.Title)
             Finally
                 If progressBar IsNot Nothing Then
                     progressBar.Close()
