@@ -337,9 +337,9 @@ Public Class ImportSqlCeDialog
                 sourceType = Me.dtSource.Columns.Item(info.ColSourceHeaderName).DataType
 
                 ' typesDict is keyed by the target type and lists the source types it accepts. A
-                ' mapped target column whose type is not a key, such as Int16 or Guid, throws
-                ' KeyNotFoundException here.
-                If Array.IndexOf(typesDict(targetType.ToString), sourceType.ToString) < 0 Then
+                ' mapped target column whose type is not a key, such as Int16 or Guid, is reported
+                ' as incompatible.
+                If Not typesDict.ContainsKey(targetType.ToString) OrElse Array.IndexOf(typesDict(targetType.ToString), sourceType.ToString) < 0 Then
                     'Error: incompatible types
                     dtErrors.Rows.Add(0, "", ImportErrorsEnum.IncompatibleTypes, String.Format("Cannot map Column [{0}] of type {1} to Column [{2}] of type {3}", info.ColName, targetType.ToString, info.ColSourceHeaderName, sourceType.ToString))
                 Else
@@ -398,6 +398,7 @@ Public Class ImportSqlCeDialog
 
             ' DoEvents lets the progress window paint before FillTarget blocks the UI thread.
             System.Windows.Forms.Application.DoEvents()
+            Dim dtBackup As DataTable = Me.dtTarget.Copy()
             Try
                 ' Index 0 is "Clear existing…" and index 1 is "Keep existing…", in the same order
                 ' as the designer items.
@@ -408,6 +409,8 @@ Public Class ImportSqlCeDialog
                         Me.FillTarget(FillModeEnum.LeaveExistingRowsUnchanged)
                 End Select
             Catch ex As Exception
+                Me.dtTarget.Clear()
+                Me.dtTarget.Merge(dtBackup)
                 MsgBox("Import Failed.")
                 e.Cancel = True
                 Me.Enabled = True
