@@ -188,7 +188,6 @@ Public Class SqlCeDataHelper
                     If sql.Contains(p) Then
                         .Parameters.AddWithValue(p, params(i - 1))
                     Else
-                        MsgBox("Query does not match supplied param values")
                         Throw New Exception("Query does not match supplied param values")
                     End If
                 Next
