@@ -194,8 +194,11 @@ Public Class SqlCeTableHelper
         Finally
             ' free all OLEDB/ADO.NET resources and allow application to terminate
             If objConnection IsNot Nothing Then objConnection.Close()
+            objDataAdapter.Dispose()
             objDataAdapter = Nothing
+            objCommand.Dispose()
             objCommand = Nothing
+            objConnection.Dispose()
             objConnection = Nothing
         End Try
     End Function
@@ -253,7 +256,6 @@ Public Class SqlCeTableHelper
                     If sql.Contains(p) Then
                         .Parameters.AddWithValue(p, params(i - 1))
                     Else
-                        MsgBox("Query does not match supplied param values")
                         Throw New Exception("Query does not match supplied param values")
                     End If
                 Next
