@@ -94,6 +94,7 @@ Public Class SqlCeUpdateHelper
         Dim spcIH As New SqlCeHelper(spcConStr, Me.SilentMode)
         ' The specimen is created without a password and built from SqlScript to serve as the
         ' reference schema.
+        Try
         spcIH.CreateDatabase(spcFilePath, "")
         spcIH.CreateDatabaseObjects(Me.SqlScript)
         Log.AppendLine("Specimen created")
@@ -259,7 +260,7 @@ Public Class SqlCeUpdateHelper
                             ' COLUMN [C] nvarchar(100) NULL;".
                             sql = String.Format("ALTER TABLE [{0}] ALTER COLUMN [{1}] {2}({3}) {4};", t, colName, colType.ToLower, colLength, colNullable)
                         Case "Money".ToLower
-                            sql = String.Format("ALTER TABLE [{0}] ALTER COLUMN [{1}] {2}({3},{4}) {5};", t, colName, colType.ToLower, colLength, numScale, colNullable)
+                            sql = String.Format("ALTER TABLE [{0}] ALTER COLUMN [{1}] {2} {3};", t, colName, colType.ToLower, colNullable)
                         ' Other types are left unchanged, with no log entry.
                         Case Else
                             If SilentMode = False Then
@@ -274,8 +275,10 @@ Public Class SqlCeUpdateHelper
             Next
         Next
 
+        Finally
         'Now delete the specimen database file
         System.IO.File.Delete(spcFilePath)
+        End Try
         Log.AppendLine("Specimen successfully deleted")
         Log.AppendLine("Update Finished")
         Log.AppendLine("-----------------------------")
