@@ -105,6 +105,7 @@ Public Class DocListViewControl
                 Else
                     thumbIndexImage = StreamConvertHelper.BytesToImage(row.Item(ThumbIndexDataPropertyName))
                     If thumbIndexImage.Width <> TargetThumbnailWidth OrElse thumbIndexImage.Height <> TargetThumbnailHeight Then
+                        thumbIndexImage.Dispose()
                         thumbIndexImage = GetThumbIndexImage(extension, row.Item(ByteDataPropertyName))
                         row.Item(ThumbIndexDataPropertyName) = StreamConvertHelper.ImageToBytes(thumbIndexImage, System.Drawing.Imaging.ImageFormat.Png)
                         DataModified = True
@@ -310,7 +311,7 @@ skip:
                 .AddExtension = True
                 .CheckFileExists = True
                 .Filter = "All Files (*.*)|*.*"
-                .InitialDirectory = System.Environment.SpecialFolder.MyComputer.ToString()
+                .InitialDirectory = System.Environment.GetFolderPath(System.Environment.SpecialFolder.MyComputer)
                 .Multiselect = True
                 .Title = "Select Attachments to store in the database."
 
