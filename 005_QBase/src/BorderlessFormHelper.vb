@@ -291,19 +291,20 @@ Public Class BorderlessFormHelper
     Private Sub MyForm_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyForm.Paint
 
         Dim p As New Pen(OutlineColor, 1)
-        ' Sizes come from ClipRectangle. SizeChanged calls Refresh, so a resize repaints the whole
+        ' Sizes come from the client area. SizeChanged calls Refresh, so a resize repaints the whole
         ' surface.
-        e.Graphics.DrawRectangle(p, New Rectangle(0, 0, e.ClipRectangle.Width - 1, e.ClipRectangle.Height - 1))
+        e.Graphics.DrawRectangle(p, New Rectangle(0, 0, MyForm.ClientSize.Width - 1, MyForm.ClientSize.Height - 1))
         Dim b As New SolidBrush(BarColor)
-        Dim r1 As New Rectangle(0, 0, e.ClipRectangle.Width, TopRectHeight)
+        Dim r1 As New Rectangle(0, 0, MyForm.ClientSize.Width, TopRectHeight)
         ' One pixel shorter so the last row stays the outline. With height 300 and bar 20, the bar
         ' fills rows 280–298.
-        Dim r2 As New Rectangle(0, e.ClipRectangle.Height - BottomRectHeight, e.ClipRectangle.Width, BottomRectHeight - 1)
+        Dim r2 As New Rectangle(0, MyForm.ClientSize.Height - BottomRectHeight, MyForm.ClientSize.Width, BottomRectHeight - 1)
         Try
             e.Graphics.FillRectangle(b, r1)
             e.Graphics.FillRectangle(b, r2)
         Finally
             b.Dispose()
+            p.Dispose()
         End Try
     End Sub
 
