@@ -48,6 +48,7 @@ Public Class CalendarCell : Inherits DataGridViewTextBoxCell
             col.MaxValue = DateTimePicker.MaximumDateTime
         End If
 
+        ctl.MaxDate = DateTimePicker.MaximumDateTime
         ctl.MinDate = col.MinValue
         ctl.MaxDate = col.MaxValue
 
