@@ -30,7 +30,7 @@ Public Class CalendarColumn : Inherits DataGridViewColumn
         End Get
         Set(ByVal value As DataGridViewCell)
             If value IsNot Nothing AndAlso _
-                Not value.GetType().IsAssignableFrom(GetType(CalendarCell)) Then
+                Not GetType(CalendarCell).IsAssignableFrom(value.GetType()) Then
                 Throw New InvalidCastException("Must be a CalendarCell")
             End If
             MyBase.CellTemplate = value
