@@ -48,6 +48,7 @@ Friend Class CalendarEditingControl : Inherits DateTimePicker
 
     Public Function GetEditingControlFormattedValue(ByVal context As DataGridViewDataErrorContexts) _
                               As Object Implements IDataGridViewEditingControl.GetEditingControlFormattedValue
+        If Me.ShowCheckBox AndAlso Not Me.Checked Then Return String.Empty
         Return Me.Value.ToString(CustomFormat)
     End Function
 
