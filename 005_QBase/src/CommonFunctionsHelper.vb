@@ -119,9 +119,13 @@ Friend Class CommonFunctionsHelper
             End If
         End If
 
-        ' Strips leading and trailing backslashes so a relative name joins MyDocuments with one
-        ' separator, e.g. "\Data\" becomes MyDocuments\Data.
-        FolderName = FolderName.Trim(CType("\", Char))
+        ' Strips trailing backslashes, and leading ones from a relative name, so a relative name joins
+        ' MyDocuments with one separator, e.g. "\Data\" becomes MyDocuments\Data.
+        If FolderNameISRelative Then
+            FolderName = FolderName.Trim(CType("\", Char))
+        Else
+            FolderName = FolderName.TrimEnd(CType("\", Char))
+        End If
 
         If FolderNameISRelative Then
             FolderName = My.Computer.FileSystem.SpecialDirectories.MyDocuments & "\" & FolderName
@@ -267,7 +271,10 @@ Friend Class CommonFunctionsHelper
 
         Dim nfiloc As New Globalization.NumberFormatInfo
         Dim nfiinv As New Globalization.NumberFormatInfo
-        nfiinv.NumberDecimalSeparator = TreeData.GetDbParamAsString("DecimalPoint")
+        Dim tmpdecsep As String = TreeData.GetDbParamAsString("DecimalPoint")
+        If tmpdecsep <> "" Then
+            nfiinv.NumberDecimalSeparator = tmpdecsep
+        End If
         If Not IsDBNull(cir("ColThousandsSep")) Then
             nfiinv.NumberGroupSeparator = cir("ColThousandsSep").ToString
         End If
