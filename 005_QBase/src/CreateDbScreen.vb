@@ -168,6 +168,10 @@ Public Class TemplatesStripRenderer
         Dim Pen As New Pen(Color.White, 1)
         Dim Rec As New Rectangle(0, 0, e.AffectedBounds.Width, e.AffectedBounds.Height)
 
-        G.DrawRectangle(Pen, Rec)
+        Try
+            G.DrawRectangle(Pen, Rec)
+        Finally
+            Pen.Dispose()
+        End Try
     End Sub
 End Class
