@@ -197,8 +197,8 @@ Public Class CheckBoxFieldControlOld
             Return b_value
         End Get
         Set(value As Boolean)
-            If b_value <> value Then
-                b_value = value
+            b_value = value
+            If MyTsBtn.Checked <> value Then
                 MyTsBtn.Checked = value
             End If
             ' The checked state is only written when it differs, but fModified is always reset and
