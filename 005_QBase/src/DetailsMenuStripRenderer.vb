@@ -355,7 +355,7 @@ Public Class DetailsMenuStripRenderer
     ''' spans x and y from 3 to 19, with the check image placed at (2,3).
     ''' </summary>
     Protected Overrides Sub OnRenderItemCheck(ByVal e As ToolStripItemImageRenderEventArgs)
-        Dim ChkPen As New Pen(Color.NavajoWhite, 1)
+        Using ChkPen As New Pen(Color.NavajoWhite, 1)
         Dim g As Graphics = e.Graphics
         Dim Rect As New Rectangle(Point.Empty, e.Item.Size)
 
@@ -377,6 +377,7 @@ Public Class DetailsMenuStripRenderer
         g.DrawLines(ChkPen, Points)
 
         g.DrawImage(e.Image, New Point(2, 3))
+        End Using
 
     End Sub
 
