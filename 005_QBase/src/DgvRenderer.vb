@@ -14,6 +14,7 @@ Public Class DgvRenderer
         Dim g As Graphics = e.Graphics
         Dim BorderPen As New Pen(SystemColors.ActiveCaption, 1)
         Dim Rect As New Rectangle(0, 0, e.ClipRectangle.Width, e.ClipRectangle.Height)
+        BorderPen.Dispose()
     End Sub
 
     Private Sub MyDgv_RegionChanged(ByVal sender As Object, ByVal e As EventArgs) Handles MyDgv.RegionChanged
