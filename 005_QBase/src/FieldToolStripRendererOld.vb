@@ -45,6 +45,7 @@ Public Class FieldToolStripRendererOld
             Border(0) = New Point(BaseRect.X, BaseRect.Height)
             Border(1) = New Point(BaseRect.Width, BaseRect.Height)
             .DrawLines(RectPen, Border)
+            RectPen.Dispose()
         End With
     End Sub
 
