@@ -15,7 +15,7 @@ Public Class IconPickerDialog
     End Enum
 
     ''' <summary>
-    ''' Always the Name of the clicked or imported button, which is the resource key or the IconKey
+    ''' Always the Name of the clicked button, which is the resource key or the IconKey
     ''' column value.
     ''' </summary>
     Public SelIconKey As String
@@ -190,6 +190,8 @@ Public Class IconPickerDialog
         End With
 
         If OpenFileDialog.ShowDialog(My.Forms.MainWindow) = DialogResult.OK Then
+            Dim prevKey As String = SelIconKey
+            Dim prevImg As System.Drawing.Image = SelIconImg
 
             For Each strFullname As String In OpenFileDialog.FileNames
 
@@ -252,6 +254,9 @@ Public Class IconPickerDialog
                     IconData.dtUserIcons.Rows.Add(row)
                 End If
             Next
+            SelIconKey = prevKey
+            SelIconImg = prevImg
+            If ToolStripIcons.Items.ContainsKey(prevKey) Then SelIconImg = ToolStripIcons.Items(prevKey).Image
             OpenFileDialog = Nothing
             'Save changes to the user icons
             IconData.UpdateUserIcons()
@@ -267,6 +272,11 @@ Public Class IconPickerDialog
             ' The row is only marked deleted here; UpdateUserIcons saves the change.
             delRow.Delete()
             ToolStripIcons.Items.RemoveByKey(SelIconKey)
+            SelIconKey = Nothing
+            SelIconImg = Nothing
+            btnOK.Enabled = False
+            btnExport.Enabled = False
+            btnRemove.Enabled = False
             'Save changes to the user icons
             IconData.UpdateUserIcons()
         End If
