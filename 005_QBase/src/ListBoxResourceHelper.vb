@@ -16,6 +16,7 @@ Public Class ListBoxResourceHelper
 
         Me.SourceListBox = SourceListbox
         Me.Sep = Sep
+        Me.ThrowEx = ThrowEx
         Me.Initialize()
 
     End Sub
