@@ -149,6 +149,8 @@ Partial Public Class ListColumnsAndFieldsForm
     Private Sub Me_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         ' Data is loaded on Shown, after Load has set up the image list and the renderers.
         FeedCommonData()
+        ' A missing list or view has closed the dialog already.
+        If myViewInfoRow Is Nothing Then Exit Sub
         PreparePropertiesGrid()
         EventLock = False
         ' Page buttons become usable only after the grid rows and TypeMatrixDict exist.
@@ -301,6 +303,7 @@ Partial Public Class ListColumnsAndFieldsForm
             MsgBox("The list Has not been found")
             DialogResult = DialogResult.Cancel
             Me.Close()
+            Exit Sub
         End If
 
         thListViewInfo.SetPrimaryKey(New String() {"ViewGUID"}, True)
@@ -310,6 +313,7 @@ Partial Public Class ListColumnsAndFieldsForm
             MsgBox("The view Has not been found")
             DialogResult = DialogResult.Cancel
             Me.Close()
+            Exit Sub
         End If
 
         '---------------
