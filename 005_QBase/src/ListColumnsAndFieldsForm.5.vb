@@ -847,9 +847,11 @@ foundlabel:
         ' Create node and select it
         Dim newNode As New TreeNode
 
-        ' When no node is selected, newNode is never attached and its Parent is Nothing. The card
-        ' guid lookup below then fails, so a node must be selected here. AddCard leaves its new
-        ' card selected, so an empty tree is covered.
+        ' When no node is selected, the last card is used so that newNode always gets a parent
+        ' card. AddCard above ensures at least one card exists.
+        If selectedNode Is Nothing Then
+            selectedNode = TreeViewExtColumns.Nodes(TreeViewExtColumns.Nodes.Count - 1)
+        End If
         If selectedNode IsNot Nothing Then
             ' There must be an active selection, so add below and select
             Dim selectedNodeIndex As Integer = selectedNode.Index
