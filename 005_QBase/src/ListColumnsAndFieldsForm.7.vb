@@ -99,9 +99,9 @@ Partial Public Class ListColumnsAndFieldsForm
                             If cell.Value.ToString().Contains("%") Then
                                 ' VB "/" divides as floating point, so "5%" becomes 0.05 rather
                                 ' than 0, and is written with P0.
-                                curColData(propertyName) = (Int32.Parse(cell.Value.ToString().Trim("%"c), nfiWorkForParse) / 100).ToString("P0", nfiWork)
+                                curColData(propertyName) = (Int32.Parse(cell.Value.ToString().Trim("%"c), NumberStyles.Integer Or NumberStyles.AllowThousands, nfiWorkForParse) / 100).ToString("P0", nfiWork)
                             Else
-                                curColData(propertyName) = Int32.Parse(cell.Value.ToString(), nfiWorkForParse).ToString(nfiWork)
+                                curColData(propertyName) = Int32.Parse(cell.Value.ToString(), NumberStyles.Integer Or NumberStyles.AllowThousands, nfiWorkForParse).ToString(nfiWork)
                             End If
                         Catch ex As Exception
                             ' Text that does not parse clears both the stored value and the cell.
@@ -151,7 +151,7 @@ Partial Public Class ListColumnsAndFieldsForm
                         End If
                         Try
                             curColData(propertyName) = _
-                                System.DateTime.ParseExact(cell.Value.ToString(), ParseFormat, info).ToString(SaveFormat)
+                                System.DateTime.ParseExact(cell.Value.ToString(), ParseFormat, info).ToString(SaveFormat, CultureInfo.InvariantCulture)
                         Catch ex As Exception
                             curColData(propertyName) = ""
                             cell.Value = ""
