@@ -164,7 +164,7 @@ Partial Public Class ListColumnsAndFieldsForm
     ''' Produces e.g. "Arial, 9.75pt, Bold, Italic". A plain font ends in "Regular".
     ''' </summary>
     Public Function ToDescription(ByVal fnt As Font) As String
-        Return fnt.Name & ", " & CStr(fnt.Size) & "pt, " & fnt.Style.ToString
+        Return fnt.Name & ", " & fnt.Size.ToString(System.Globalization.CultureInfo.InvariantCulture) & "pt, " & fnt.Style.ToString
     End Function
     ''' <summary>
     ''' Rows turn pink while their value cell has error text. Nothing resets the back colour to
@@ -237,6 +237,8 @@ Partial Public Class ListColumnsAndFieldsForm
         ElseIf TypeOf e.Control Is TextBox Then
             If GetPropertyKeyOfPropertyRow(dgvFieldProperties.CurrentCell.RowIndex) = "ColName" OrElse GetPropertyKeyOfPropertyRow(dgvFieldProperties.CurrentCell.RowIndex) = "CardName" Then
                 dgvTbFieldNameEditingControl = CType(dgvFieldProperties.EditingControl, DataGridViewTextBoxEditingControl)
+            Else
+                dgvTbFieldNameEditingControl = Nothing
             End If
         End If
     End Sub
@@ -279,7 +281,8 @@ Partial Public Class ListColumnsAndFieldsForm
         ' CInt rounds to 26.
         dgv.RowTemplate.Height = CInt(dgv.Font.Height * 1.3 + 6)
         'bold the field (column) name:
-        GetPropertyValueCell("ColName").Style.Font = New Font(dgv.Font, FontStyle.Bold)
+        Dim nameCell As DataGridViewCell = GetPropertyValueCell("ColName")
+        If nameCell IsNot Nothing Then nameCell.Style.Font = New Font(dgv.Font, FontStyle.Bold)
         For Each r As DataGridViewRow In dgv.Rows
             r.Height = dgv.RowTemplate.Height
         Next
