@@ -15,6 +15,8 @@ Public Class ListData
     Private thCardInfo As SqlCeTableHelper
     Public dtCardInfo As DataTable
     Private sqlCehelper As SqlCeHelper
+    Private myClearBeforeFill As Boolean = True
+    Private cardFeedOk As Boolean
 
     Public Sub New(constr As String, listGuid As Guid, feedAllYN As Boolean, clearBeforeFill As Boolean)
         ' An empty guid leaves every helper unset, so any later Feed, Update or Delete call on
@@ -23,6 +25,7 @@ Public Class ListData
 
         MyConnStr = constr
         MyListGuid = listGuid
+        myClearBeforeFill = clearBeforeFill
         ' Nothing when the list guid is not in TreeData.dtListInfo.
         MyListInfoRow = TreeData.dtListInfo.Rows.Find(listGuid)
 
@@ -54,7 +57,7 @@ Public Class ListData
 
     Public Function FeedMasterData() As Boolean
         FeedCardInfo()
-        Return True
+        Return cardFeedOk
     End Function
 
     Public Function FeedValues() As Boolean
@@ -80,9 +83,9 @@ Public Class ListData
     Public Sub FeedColInfo(orderByFieldOrder As Boolean)
         Try
             If orderByFieldOrder Then
-                thColInfo.FillByParamAndOrder("ColListGuid", MyListGuid, "ColOrder", False, True)
+                thColInfo.FillByParamAndOrder("ColListGuid", MyListGuid, "ColOrder", False, myClearBeforeFill)
             Else
-                thColInfo.FillByParam("ColListGuid", MyListGuid, True)
+                thColInfo.FillByParam("ColListGuid", MyListGuid, myClearBeforeFill)
             End If
         Catch ex As Exception
             MsgBox("Loading data from database failed !", MsgBoxStyle.Critical, My.Application.Info.Title)
@@ -119,7 +122,7 @@ Public Class ListData
     End Sub
     Public Sub FeedColViewInfoByView(viewGuid As Guid)
         Try
-            thColViewInfo.FillByParam("ViewGuid", viewGuid, True)
+            thColViewInfo.FillByParam("ViewGuid", viewGuid, myClearBeforeFill)
         Catch ex As Exception
             MsgBox("Loading data from database failed !", MsgBoxStyle.Critical, My.Application.Info.Title)
             Exit Sub
@@ -127,7 +130,7 @@ Public Class ListData
     End Sub
     Public Sub FeedColViewInfoByColumn(colGuid As Guid)
         Try
-            thColViewInfo.FillByParam("ColGuid", colGuid, True)
+            thColViewInfo.FillByParam("ColGuid", colGuid, myClearBeforeFill)
         Catch ex As Exception
             MsgBox("Loading data from database failed !", MsgBoxStyle.Critical, My.Application.Info.Title)
             Exit Sub
@@ -163,9 +166,10 @@ Public Class ListData
     Public Sub FeedCardInfo()
         Try
             ' Cards of this list only, sorted by CardOrder.
-            thCardInfo.FillByParamAndOrder("ListGUID", MyListGuid, "CardOrder", False, True)
+            cardFeedOk = thCardInfo.FillByParamAndOrder("ListGUID", MyListGuid, "CardOrder", False, myClearBeforeFill)
 
         Catch ex As Exception
+            cardFeedOk = False
             MsgBox("Loading data from database failed !", MsgBoxStyle.Critical, My.Application.Info.Title)
             Exit Sub
         End Try
