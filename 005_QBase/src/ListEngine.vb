@@ -153,6 +153,7 @@ Public Class ListEngine
             If AppVars.PowerMode Then
                 MsgBox("LE BW Error: " & e.Error.ToString)
             End If
+            If RepeatRequest Then StartAsyncLoad()
 
         Else
             Dim dt As DataTable = e.Result
@@ -161,6 +162,7 @@ Public Class ListEngine
                 If myTableHelper Is Nothing Then
                     MsgBox("nothing")
                 End If
+                If RepeatRequest Then StartAsyncLoad()
             Else
                 ' A pending request discards this result and reloads; the binding stays detached
                 ' until a load finishes with nothing pending.
