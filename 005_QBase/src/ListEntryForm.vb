@@ -869,7 +869,7 @@ Public Class ListEntryForm
         End Select
 
         'Name the control after the column Guid
-        If ctrl IsNot Nothing AndAlso Not Information.IsDBNull(cir.Item("ColName")) Then
+        If ctrl IsNot Nothing Then
             ' Sizing, refresh and save all parse the control Name as the column Guid.
             ctrl.Name = cir.Item("ColGuid").ToString
         End If
@@ -930,7 +930,7 @@ Public Class ListEntryForm
                         ' Heights are taken per line as the tallest fixed height (column 0) and
                         ' the largest percentage (column 1). For example, a line with fixed
                         ' heights 30 and 50 counts as 50.
-                        If currentTotalFieldHeight(idx, 0) < 20 Then currentTotalFieldHeight(idx, 0) = 20
+                        If currentTotalFieldHeight(idx, 0) < 38 Then currentTotalFieldHeight(idx, 0) = 38
                     Else
                         If currentTotalFieldHeight(idx, 0) < CInt(currentFieldInfo.Item("FieldViewHeight")) Then
                             currentTotalFieldHeight(idx, 0) = currentFieldInfo.Item("FieldViewHeight")
@@ -1434,7 +1434,12 @@ Public Class ListEntryForm
 
                 Case ColTypesEnum.DateTime
                     With DirectCast(f, DateTimeFieldControl)
-                        Me.MyDataRow.Item(colInfoRow.Item("ColGuid").ToString) = .Value
+                        ' A cleared check box leaves the date empty.
+                        If .myDateTimePicker.Checked Then
+                            Me.MyDataRow.Item(colInfoRow.Item("ColGuid").ToString) = .Value
+                        Else
+                            Me.MyDataRow.Item(colInfoRow.Item("ColGuid").ToString) = DBNull.Value
+                        End If
                     End With
 
                 Case ColTypesEnum.Category
