@@ -25,6 +25,10 @@ Public Class ListImageColumnHelper
   Private dtAttachments As DataTable = thAttachments.DataTable
   Private drAttachments As DataRow
   Private ReqHeight As Integer
+  Private FailedCells As New HashSet(Of Tuple(Of Integer, Integer))
+  Private LoadGeneration As Integer
+  Private RunGeneration As Integer
+  Private RunKey As Tuple(Of Integer, Integer)
   Public Sub New(ByVal lvc As ListViewControl)
     MyLVC = lvc
     MyDGV = lvc.MyDGV
@@ -51,6 +55,7 @@ Public Class ListImageColumnHelper
     If CellStore.ContainsKey(Tuple.Create(rowIx, colIx)) Then
       If reset Then
         CellStore.Item(Tuple.Create(rowIx, colIx)) = Nothing
+        FailedCells.Remove(Tuple.Create(rowIx, colIx))
         mimg = Nothing
       Else
         mimg = CellStore.Item(Tuple.Create(rowIx, colIx))
@@ -60,6 +65,7 @@ Public Class ListImageColumnHelper
       End If
     Else
       CellStore.Add(Tuple.Create(rowIx, colIx), Nothing)
+      FailedCells.Remove(Tuple.Create(rowIx, colIx))
     End If
 
     If mimg Is Nothing Then
@@ -75,11 +81,13 @@ Public Class ListImageColumnHelper
     End If
   End Sub
   ''' <summary>
-  ''' Any load still running is dropped when it completes, because its key is gone.
+  ''' Any load still running is dropped when it completes, because it belongs to an earlier load.
   ''' </summary>
   Public Sub ClearImageRequests()
     Tmr.Stop()
     CellStore.Clear()
+    FailedCells.Clear()
+    LoadGeneration += 1
   End Sub
 
   Private Sub Tmr_Tick(sender As Object, e As EventArgs) Handles Tmr.Tick
@@ -100,6 +108,8 @@ Public Class ListImageColumnHelper
       ' polling stops.
       If rowIx > rowCount - 1 Then
         CellStore.Clear()
+        FailedCells.Clear()
+        LoadGeneration += 1
         blnRestart = False
         Exit For
       End If
@@ -107,17 +117,20 @@ Public Class ListImageColumnHelper
       ' Keeps cells from 20 rows above to 60 below the first visible row. With a first row of 100
       ' that is rows 81 to 159. Anything else is evicted.
       If MyDGV.Item(colIx, rowIx).Displayed OrElse (rowIx > firstRowOfCurView - 20 AndAlso rowIx < firstRowOfCurView + 60) Then
-        If kvp.Value Is Nothing Then
+        If kvp.Value Is Nothing AndAlso Not FailedCells.Contains(kvp.Key) Then
           blnRestart = True
           ' Only one load runs at a time. Other pending cells wait for later ticks.
           If Not BW.IsBusy Then
             Dim rowGuid As Guid = MyLVC.MyDGV.Item("RowGuid", rowIx).Value
             Dim attcolguid As Guid = Guid.Parse(MyLVC.MyDGV.Columns(colIx).Name)
+            RunKey = kvp.Key
+            RunGeneration = LoadGeneration
             BW.RunWorkerAsync(Tuple.Create(rowIx, colIx, rowGuid, attcolguid))
           End If
         End If
       Else
         CellStore.Remove(Tuple.Create(rowIx, colIx))
+        FailedCells.Remove(Tuple.Create(rowIx, colIx))
       End If
     Next
     If blnRestart Then Tmr.Start()
@@ -142,6 +155,7 @@ Public Class ListImageColumnHelper
               ' Keeps the aspect ratio. A 400x200 image at height 18 gives a width of 36.
               Dim w As Integer = ReqHeight * (img.Width / img.Height)
               rectangle = img.GetThumbnailImage(w, ReqHeight, Nothing, IntPtr.Zero)
+              img.Dispose()
             End If
           End If
         End If
@@ -151,7 +165,11 @@ Public Class ListImageColumnHelper
   End Sub
   Private Sub BW_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BW.RunWorkerCompleted
     If MyLVC.IsDisposed OrElse MyLVC.Disposing Then Exit Sub
-    If e.Error IsNot Nothing OrElse e.Result Is Nothing Then Exit Sub
+    If RunGeneration <> LoadGeneration Then Exit Sub
+    If e.Error IsNot Nothing OrElse e.Result Is Nothing Then
+      FailedCells.Add(RunKey)
+      Exit Sub
+    End If
 
     Dim args As Tuple(Of Integer, Integer, Drawing.Image) = e.Result
     If e.Error Is Nothing Then
@@ -162,6 +180,8 @@ Public Class ListImageColumnHelper
           ' The arguments are column first, then row.
           MyLVC.MyDGV.UpdateCellValue(args.Item2, args.Item1)
         End If
+      Else
+        FailedCells.Add(RunKey)
       End If
     End If
   End Sub
