@@ -1096,6 +1096,7 @@ Public Class MainWindow
                     End Select
                 End If
             End If
+            If ImageIn IsNot Nothing Then ImageIn.Dispose()
             Me.Activate()
         End If
     End Sub
