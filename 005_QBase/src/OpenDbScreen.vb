@@ -18,7 +18,15 @@ Public Class OpenDbScreen
     Public Sub LoadRecent()
         ' Clear also removes the designer's tsbtnBrowse. The tile built here takes its place as
         ' the first item.
+        Dim OldItems(tsRecent.Items.Count - 1) As ToolStripItem
+        tsRecent.Items.CopyTo(OldItems, 0)
         tsRecent.Items.Clear()
+        For Each OldItem As ToolStripItem In OldItems
+            Dim OldFont As Font = Nothing
+            If OldItem.Name = OpenBtnName OrElse TypeOf OldItem Is RecentTileControlHost Then OldFont = OldItem.Font
+            OldItem.Dispose()
+            If OldFont IsNot Nothing Then OldFont.Dispose()
+        Next
 
         Dim Tile As ToolStripButton = New ToolStripButton
         tsRecent.Items.Add(Tile)
