@@ -82,7 +82,9 @@ Public Class PictureFieldControl
             ' already shown.
             If tmpValue IsNot Value Then
                 Value = tmpValue
+                Dim oldImage As Image = myPictureBox.Image
                 myPictureBox.Image = StreamConvertHelper.BytesToImage(Value)
+                If oldImage IsNot Nothing Then oldImage.Dispose()
             End If
         End If
     End Sub
@@ -114,6 +116,7 @@ Public Class PictureFieldControl
             If drAttachments IsNot Nothing Then
                 drAttachments.Delete()
                 thAttachments.Update()
+                drAttachments = Nothing
             End If
         End If
     End Sub
