@@ -252,7 +252,6 @@ Public Class PublishToExcelClass
 
             Dim r, c As Integer
             ' Headers
-            If ShowColumnHeaders Then
                 ' Visible columns only, walked in display order; the sheet column advances by one
                 ' per visible column, so hidden columns leave no gaps.
                 col = visibleCols(0)
@@ -309,8 +308,6 @@ Public Class PublishToExcelClass
                 ' The column after the last data column gets the same margin width as the column
                 ' before the first.
                 .Columns(c + 1).Width = 10 * ColWidthMultiplier
-
-            End If
 
             ' Title
             If Title <> String.Empty Then
