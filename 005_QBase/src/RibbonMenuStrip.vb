@@ -152,7 +152,9 @@ Public Class RibbonMenuStrip
                         If CInt(tmpButton.Tag) = 1 OrElse CInt(tmpButton.Tag) = 2 Then
                             tmpButton.Checked = False
                             ' Clears bold from tabs that were active before.
-                            tmpButton.Font = New Font(tmpButton.Font, FontStyle.Regular)
+                            If tmpButton.Font.Style <> FontStyle.Regular Then
+                                tmpButton.Font = New Font(tmpButton.Font, FontStyle.Regular)
+                            End If
                             tmpButton.Overflow = ToolStripItemOverflow.AsNeeded
                         End If
                     End If
@@ -162,7 +164,7 @@ Public Class RibbonMenuStrip
                 With ActiveTabToBeChanged
                     .Checked = True
 
-                    If ActiveTabTextInBold = True Then
+                    If ActiveTabTextInBold = True AndAlso .Font.Style <> FontStyle.Bold Then
                         .Font = New Font(.Font, FontStyle.Bold)
                     End If
                     'Unhide it and give it max width
