@@ -34,6 +34,7 @@ Public Class RibbonMenuStripRenderer
 
         ' The pen is rebuilt on each paint so a changed OutlineColor shows up without further
         ' steps.
+        If TabOutlinePen IsNot Nothing Then TabOutlinePen.Dispose()
         TabOutlinePen = New Pen(OutlineColor, 1)
 
         Dim g As Graphics = e.Graphics
@@ -138,7 +139,9 @@ Public Class RibbonMenuStripRenderer
 
             ' e.Graphics is clipped to this item, so the strip's own surface is used to repaint
             ' the bottom line after the tab has painted over it.
-            Me.RedrawTabOutline(e.ToolStrip, e.ToolStrip.CreateGraphics)
+            Using tsg As Graphics = e.ToolStrip.CreateGraphics
+                Me.RedrawTabOutline(e.ToolStrip, tsg)
+            End Using
         Else
             ' Closed octagon with corners cut by Rounding; Pts(8) repeats Pts(0) so DrawLines
             ' closes it. For a 40x22 item with Rounding 3: (1,18) (1,3) (4,0) (36,0) (39,3)
@@ -185,6 +188,7 @@ Public Class RibbonMenuStripRenderer
     End Sub
     Protected Overrides Sub OnRenderDropDownButtonBackground(ByVal e As ToolStripItemRenderEventArgs)
 
+        If TabOutlinePen IsNot Nothing Then TabOutlinePen.Dispose()
         TabOutlinePen = New Pen(OutlineColor, 1)
 
         Dim g As Graphics = e.Graphics
@@ -260,6 +264,7 @@ Public Class RibbonMenuStripRenderer
     End Sub
     Protected Overrides Sub OnRenderMenuItemBackground(ByVal e As System.Windows.Forms.ToolStripItemRenderEventArgs)
 
+        If TabOutlinePen IsNot Nothing Then TabOutlinePen.Dispose()
         TabOutlinePen = New Pen(OutlineColor, 1)
 
         Dim g As Graphics = e.Graphics
@@ -321,6 +326,7 @@ Public Class RibbonMenuStripRenderer
             g.FillPolygon(myBrush, Pts4)
         End Using
         g.DrawLines(CheckPen, Pts4)
+        CheckPen.Dispose()
 
         ' The check image is drawn on top of the box, offset to sit inside it.
         g.DrawImage(e.Image, New Point(2, 3))
@@ -345,6 +351,7 @@ Public Class RibbonMenuStripRenderer
     ''' </summary>
     Private Sub RedrawTabOutline(ByVal ts As ToolStrip, ByVal g As Graphics)
 
+        If TabOutlinePen IsNot Nothing Then TabOutlinePen.Dispose()
         TabOutlinePen = New Pen(OutlineColor, 1)
 
         Dim SizeOfTS As New Rectangle(Point.Empty, ts.Size)
