@@ -490,6 +490,9 @@ Public Class RibbonStripRenderer
                         TopColor0 = Color.Transparent
                         BottomColor1 = Color.Transparent
                     End If
+                Else
+                    TopColor0 = Color.Transparent
+                    BottomColor1 = Color.Transparent
                 End If
 
             Case "ddTabStyle" 'this is the header
@@ -647,6 +650,7 @@ Public Class RibbonStripRenderer
                 b.Dispose()
             End Try
         End If
+        splitpen.Dispose()
     End Sub
 
     Protected Overrides Sub OnRenderMenuItemBackground(ByVal e As System.Windows.Forms.ToolStripItemRenderEventArgs)
@@ -723,7 +727,11 @@ Public Class RibbonStripRenderer
             b0.Dispose()
         End Try
 
-        g1.DrawLines(pens, points)
+        Try
+            g1.DrawLines(pens, points)
+        Finally
+            pens.Dispose()
+        End Try
 
         'Draw the checkmark onto the checked item
 
