@@ -132,6 +132,7 @@ Public Class RichTextFieldControl
             If Me.drAttachments IsNot Nothing Then
                 Me.drAttachments.Delete()
                 Me.thAttachments.Update()
+                Me.drAttachments = Nothing
             End If
         End If
 
