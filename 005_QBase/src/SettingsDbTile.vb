@@ -51,7 +51,7 @@ Public Class SettingsDbTile
 
 #Region "DbIcon editing"
     Private Sub btnImportImage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnImportImage.Click
-        Dim openFileDialog1 As New OpenFileDialog()
+        Using openFileDialog1 As New OpenFileDialog()
         With openFileDialog1
             .Multiselect = False
             .InitialDirectory = My.Computer.FileSystem.CurrentDirectory
@@ -90,6 +90,7 @@ Public Class SettingsDbTile
                 drUserIcons("IconContent") = imageContent
             End If
         End With
+        End Using
     End Sub
 
     Private Sub btnRemoveDbImage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRemoveDbImage.Click
