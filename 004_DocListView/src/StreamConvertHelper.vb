@@ -7,9 +7,9 @@ Public Class StreamConvertHelper
 
     Public Shared Function BytesToImage(imagebytes() As Byte) As Image
 
-        Using ms As New MemoryStream(imagebytes)
-            Return Image.FromStream(ms)
-        End Using
+        ' The stream must stay open for the lifetime of the returned image.
+        Dim ms As New MemoryStream(imagebytes)
+        Return Image.FromStream(ms)
 
     End Function
 
@@ -21,9 +21,9 @@ Public Class StreamConvertHelper
         Try
             bm = New Bitmap(img)
             bm.Save(ms, fmt)
-            ' GetBuffer returns the stream's whole internal array, which can be longer than the
-            ' encoded image, with zero bytes after it.
-            Return ms.GetBuffer()
+            ' ToArray returns only the bytes written to the stream, which is exactly the
+            ' encoded image.
+            Return ms.ToArray()
         Catch ex As Exception
             MsgBox("Could not save the image")
             Return Nothing
