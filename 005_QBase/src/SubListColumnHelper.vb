@@ -247,7 +247,7 @@ Public Class SubListColumnHelper
                                     s.Append(", ")
                                 Case ColTypesEnum.Int4
                                     Dim numFmt As String
-                                    numFmt = "0"
+                                    numFmt = "#,##0"
                                     ' A newly built CultureInfo is writable, so its
                                     ' NumberGroupSeparator can be replaced.
                                     Dim dsep As System.Globalization.NumberFormatInfo =
@@ -264,7 +264,7 @@ Public Class SubListColumnHelper
 
                                 Case ColTypesEnum.Money
                                     Dim numFmt As String
-                                    numFmt = "0"
+                                    numFmt = "#,##0"
                                     Dim dsep As System.Globalization.NumberFormatInfo =
                                                New System.Globalization.CultureInfo("en-US", False).NumberFormat
                                     If IsDBNull(cir("ColThousandsSep")) Then
@@ -272,7 +272,7 @@ Public Class SubListColumnHelper
                                     Else
                                         dsep.NumberGroupSeparator = cir("ColThousandsSep").ToString
                                     End If
-                                    ' The "0" format rounds to a whole number, e.g. 12.40 becomes
+                                    ' The "#,##0" format rounds to a whole number, e.g. 12.40 becomes
                                     ' "12".
                                     s.Append(CType(SubEntryDR(cir("ColGuid").ToString), Decimal).ToString(numFmt, dsep))
                                     s.Append(", ")
