@@ -29,6 +29,7 @@ Public Class TabStrip
     Private DefInactiveTabsCumWidth As Integer
     Private CurrentInactiveTabsWidth As Integer
     Private DefTabWidths() As Integer
+    Private DefTabWidthsByItem As New System.Collections.Generic.Dictionary(Of ToolStripItem, Integer)
 
     Public MyRenderer As TabStripRenderer
 
@@ -96,13 +97,15 @@ Public Class TabStrip
         Dim ItemsCount As Integer = Me.Items.Count
 
         ' DefTabWidths is indexed by each item's position in Items when the control is created,
-        ' and the scaled layout reads it through Items.IndexOf. With no items it is an empty
-        ' array.
+        ' and the scaled layout reads the same widths per item from DefTabWidthsByItem. With no
+        ' items it is an empty array.
         ReDim DefTabWidths(ItemsCount - 1)
+        DefTabWidthsByItem.Clear()
 
         For i As Integer = 0 To ItemsCount - 1
             Dim MyItem As ToolStripItem = Me.Items(i)
             DefTabWidths(i) = MyItem.Width
+            DefTabWidthsByItem(MyItem) = MyItem.Width
             If MyItem.Visible Then
                 ' Only visible ToolStripButtons whose Tag is numerically 1 or 2 count as tabs.
                 ' Every other visible item adds its full width to the fixed part of the strip and
@@ -242,7 +245,9 @@ Public Class TabStrip
                                 ' Width 400, NonTabsCumWidth 150, TabsCumWidth 300 and a 120-pixel
                                 ' tab give 274 / 300 * 120 = 109.6. The Double result is rounded
                                 ' to 110 on assignment.
-                                Tab1.Width = CurrentInactiveTabsWidth / DefInactiveTabsCumWidth * DefTabWidths(Items.IndexOf(Tab1))
+                                Dim DefWidth As Integer
+                                If Not DefTabWidthsByItem.TryGetValue(Tab1, DefWidth) Then DefWidth = Tab1.GetPreferredSize(Size.Empty).Width
+                                Tab1.Width = CurrentInactiveTabsWidth / DefInactiveTabsCumWidth * DefWidth
                                 Tab1.TextAlign = Me.ShrunkTabTextAllignment
                             End If
                         End If
