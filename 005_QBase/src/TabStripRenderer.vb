@@ -32,6 +32,7 @@ Public Class TabStripRenderer
             ' on every theme refresh allocates nothing.
             If Not b_OutlineColor = p_value Then
                 b_OutlineColor = p_value
+                TabOutlinePen.Dispose()
                 TabOutlinePen = New System.Drawing.Pen(p_value, 1.0F)
             End If
         End Set
@@ -373,6 +374,7 @@ Public Class TabStripRenderer
         End Using
 
         g.DrawLines(CheckPen, polyPoint)
+        CheckPen.Dispose()
         ' The check image is placed at a fixed offset of (2,3) from the item's top-left, not
         ' centred in the square.
         g.DrawImage(e.Image, New Point(2, 3))
