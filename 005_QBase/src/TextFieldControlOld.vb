@@ -117,6 +117,7 @@ Public Class TextFieldControlOld
                 MyTextBox.Text = value
                 fModified = False
                 If value = "" Then Me.Text = "domyslny"
+                MyTextBox.Text = value
                 MyLabel.Text = fName
             End If
             ' Name carries the guid, so the owning strip's Items can be looked up by the field's
