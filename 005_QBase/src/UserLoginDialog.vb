@@ -60,7 +60,7 @@ Public Class UserLoginDialog
     Private PreviousUserGuid As Guid
 
     Private Sub UserLoginDialog_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        If Me.DialogResult = DialogResult.OK Then
+        If Me.DialogResult = DialogResult.OK AndAlso ComboBoxUsers.SelectedItem IsNot Nothing Then
             Dim UserGuid As Guid = AccountsEngine.GetUserGuid(ComboBoxUsers.SelectedItem.ToString)
 
 
