@@ -43,6 +43,8 @@ Public Class ViewSettingsForm
 
     Dim thUserList As SqlCeTableHelper
 
+    Dim comboFillHelpers As New List(Of SqlCeTableHelper)
+
 
     Dim cbCellCondition As ComboBox
 
@@ -113,6 +115,9 @@ Public Class ViewSettingsForm
         ' PrepCommonData must run first because it sets myViewInfoRow, which every later step
         ' reads. The pages are created in Load but only initialized here, once data exists.
         PrepCommonData()
+        If myViewInfoRow Is Nothing Then
+            Exit Sub
+        End If
         PrepFilterAndSqlTabs()
 
         'Prepare Views Tabs from user controls
@@ -144,6 +149,7 @@ Public Class ViewSettingsForm
             MsgBox("The view Has not been found")
             Me.DialogResult = DialogResult.Cancel
             Me.Close()
+            Exit Sub
         End If
         Me.Text = String.Format("Custom settings for the view: '{0}'", myViewInfoRow("ViewName"))
 
@@ -650,7 +656,11 @@ Public Class ViewSettingsForm
                             ' on a numeric column gives "([guid] >= 10 AND [guid] <= 20)".
                             If sqlOper = "BETWEEN" Then
                                 'Will take into account 2 values
-                                filterExpr = String.Format("([{0}] >= {1} AND [{0}] <= {2})", ColGuid, values(0).Trim, values(1).Trim)
+                                If values.Length > 1 Then
+                                    filterExpr = String.Format("([{0}] >= {1} AND [{0}] <= {2})", ColGuid, values(0).Trim, values(1).Trim)
+                                Else
+                                    filterExpr = ""
+                                End If
                             ElseIf sqlOper = "=" Then
                                 ' Several "=" values are ORed. For example, "= | 1;2" gives
                                 ' "(([guid] = 1) OR ([guid] = 2))". Numeric values are not quoted.
@@ -735,7 +745,11 @@ Public Class ViewSettingsForm
                                 filterExpr = String.Format("([{0}] {1} '%{2}%')", ColGuid, sqlOper, values(0).Trim)
                             ElseIf sqlOper = "BETWEEN" Then
                                 'Will take into account 2 values
-                                filterExpr = String.Format("([{0}] >= '{1}' AND [{0}] <= '{2}')", ColGuid, values(0).Trim, values(1).Trim)
+                                If values.Length > 1 Then
+                                    filterExpr = String.Format("([{0}] >= '{1}' AND [{0}] <= '{2}')", ColGuid, values(0).Trim, values(1).Trim)
+                                Else
+                                    filterExpr = ""
+                                End If
                             ElseIf sqlOper = "<>" Then
                                 If values.Length = 1 Then
                                     filterExpr = String.Format("([{0}] {1} '{2}')", ColGuid, sqlOper, values(0).Trim)
@@ -771,9 +785,9 @@ Public Class ViewSettingsForm
                             End If
 
                         ' Other column types accept a single quoted value. With more than one
-                        ' value the expression is empty.
+                        ' value, or for BETWEEN, which needs two, the expression is empty.
                         Case Else
-                            If values.Length = 1 Then
+                            If values.Length = 1 AndAlso sqlOper <> "BETWEEN" Then
                                 filterExpr = String.Format("([{0}] {1} '{2}')", ColGuid, sqlOper, values(0).Trim)
                             Else
                                 filterExpr = ""
@@ -782,7 +796,9 @@ Public Class ViewSettingsForm
                     End Select
 
                     ' Conditions on different columns are joined with AND.
-                    If sb.Length = 0 Then
+                    If filterExpr.Length = 0 Then
+                        ' An empty condition adds nothing.
+                    ElseIf sb.Length = 0 Then
                         sb.Append(filterExpr)
                     Else
                         sb.Append(" AND ")
@@ -942,8 +958,15 @@ Public Class ViewSettingsForm
         thCatItems.Dispose()
         thCatItems = Nothing
 
-        thUserList.Dispose()
+        If thUserList IsNot Nothing Then
+            thUserList.Dispose()
+        End If
         thUserList = Nothing
+
+        For Each th As SqlCeTableHelper In comboFillHelpers
+            th.Dispose()
+        Next
+        comboFillHelpers.Clear()
 
         MyBase.Dispose()
 
@@ -1035,6 +1058,7 @@ Public Class ViewSettingsForm
         ' only fill the combo to show the items checked or other items which have been checked before but now are unchecked
         Dim thColComboFill As New SqlCeTableHelper(DbManager.DbConnStr, "CategoriesAndChecklists", True, Not AppVars.PowerMode)
         Dim dtColComboFill As DataTable = thColComboFill.DataTable
+        comboFillHelpers.Add(thColComboFill)
         ' A fresh helper per call gives each cell its own item list, ordered by CatItemOrder.
         thColComboFill.FillByParamAndOrder("CatListGUID", catListGuid, "CatItemOrder", False, True)
 

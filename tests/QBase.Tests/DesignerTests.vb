@@ -250,15 +250,19 @@ Public Class DesignerTests
                 v.cbColumn1.SelectedIndex = v.cbColumn1.FindStringExact("Price")
                 v.rbtnDesc1.Checked = True
                 v.TabControlViewSettings.SelectedTab = v.TabPageFilter
-                v.btnAddCondition.PerformClick()
-                For Each c As Tuple(Of DataGridViewColumn, String) In {Tuple.Create(CType(v.FilterColName, DataGridViewColumn), "Price"), Tuple.Create(CType(v.FilterCondition, DataGridViewColumn), "Greater than")}
-                    v.dgvFilter.CurrentCell = v.dgvFilter(c.Item1.Index, 0)
-                    v.dgvFilter.BeginEdit(True)
-                    PickInCombo(v.dgvFilter, c.Item2)
+                ' A Between with one value adds no condition.
+                For Each cond As String() In {New String() {"Price", "Greater than", "4"}, New String() {"Count", "Between", "1"}}
+                    v.btnAddCondition.PerformClick()
+                    Dim row As Integer = v.dgvFilter.Rows.Count - 1
+                    For Each c As Tuple(Of DataGridViewColumn, String) In {Tuple.Create(CType(v.FilterColName, DataGridViewColumn), cond(0)), Tuple.Create(CType(v.FilterCondition, DataGridViewColumn), cond(1))}
+                        v.dgvFilter.CurrentCell = v.dgvFilter(c.Item1.Index, row)
+                        v.dgvFilter.BeginEdit(True)
+                        PickInCombo(v.dgvFilter, c.Item2)
+                    Next
+                    ClickCell(v.dgvFilter(v.FilterValue.Index, row))
+                    v.dgvFilter.EditingControl.Text = cond(2)
+                    v.dgvFilter.EndEdit()
                 Next
-                ClickCell(v.dgvFilter(v.FilterValue.Index, 0))
-                v.dgvFilter.EditingControl.Text = "4"
-                v.dgvFilter.EndEdit()
                 v.TabControlViewSettings.SelectedTab = v.TabPageFormatting
                 Dim fmt As ViewSettingsPageFormatting = v.TabPageFormatting.Controls.OfType(Of ViewSettingsPageFormatting).First
                 fmt.btnAddCondition.PerformClick()
