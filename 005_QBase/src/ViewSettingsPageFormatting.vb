@@ -12,6 +12,8 @@ Public Class ViewSettingsPageFormatting
     ''' Same table object that thFmtInfo updates, so rows added here are what Update writes.
     ''' </summary>
     Public dtFmtInfo As DataTable = thFmtInfo.DataTable
+    ''' <summary>Set when the stored rules of the view could not be read.</summary>
+    Private fmtLoadFailed As Boolean
     Private thUserList As SqlCeTableHelper ' to test sql filter syntax
     Private thCatItems As New SqlCeTableHelper(DbManager.DbConnStr, "CategoriesAndChecklists", False, Not AppVars.PowerMode)
     Private dtCatItems As DataTable = thCatItems.DataTable
@@ -33,9 +35,10 @@ Public Class ViewSettingsPageFormatting
         Me.thColInfo = thColInfo : dtColInfo = thColInfo.DataTable
 
         ' On failure the page still loads, with whatever dtFmtInfo holds.
-        Try : thFmtInfo.FillByParam("ViewGuid", myViewGuid, True)
+        Try : fmtLoadFailed = Not thFmtInfo.FillByParam("ViewGuid", myViewGuid, True)
         Catch ex As Exception
             MsgBox("Loading data from database failed !", MsgBoxStyle.Critical, My.Application.Info.Title)
+            fmtLoadFailed = True
         End Try
 
         ' populate the dgvFilters.
@@ -126,6 +129,8 @@ Public Class ViewSettingsPageFormatting
     ''' <summary>Assigned by caller. Saves all the data in the dgvfilters to the dtFmtInfo and saves
     ''' the dtFmtInfo to the database card.</summary>
     Public Sub Save()
+        ' The stored rules were never read, so replacing them would lose them.
+        If fmtLoadFailed Then Exit Sub
         ' unselect current dgv cell so that it commits its value to the db
         dgvFilters.CurrentCell = Nothing
         dtFmtInfo.Rows.Clear()
