@@ -4,7 +4,7 @@ Imports System.Data
 ''' data, adds new physical columns, and keeps reverse-link columns in sync.
 ''' </summary>
 Public Class ListSchemaHelper
-    Implements IDisposable          '#14
+    Implements IDisposable
 
 
     Public Const ListNotSetTxt As String = "<not set>"
@@ -75,7 +75,7 @@ Public Class ListSchemaHelper
 
         If Not AddPhysicalColumns() Then success = False
         If success Then
-            ProcessLinkedColumns()  '#18
+            ProcessLinkedColumns()
         End If
 
         Return success
@@ -153,7 +153,6 @@ Public Class ListSchemaHelper
 
     'Add To TableColumns Linked Columns
     'Delete Unlinked linked columns
-    '#18
     Public Sub ProcessLinkedColumns()
         'Delete linked columns which do not have a linked in ColInfo parent column
         'Add Linked Columns which link to them

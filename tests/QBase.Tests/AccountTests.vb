@@ -1,5 +1,5 @@
 ''' <summary>
-''' User accounts (jobs 37-40), each test on a new database made through the Create path, with a
+''' User accounts, each test on a new database made through the Create path, with a
 ''' list in a folder of the navigation, and closed at its end. The dialogs are answered as a person
 ''' would: a button that opens further dialogs is pressed after the answerer's turn (BeginInvoke),
 ''' so the answerer is free to answer those too.

@@ -1,5 +1,5 @@
 ''' <summary>
-''' The designers (jobs 25-29) on one database made through the program: lists designed in the list
+''' The designers on one database made through the program: lists designed in the list
 ''' designer from the Design ribbon, a view set in its settings dialog, a category list with items,
 ''' colours and an imported icon, and user icons imported, exported and removed in the icon picker.
 ''' </summary>

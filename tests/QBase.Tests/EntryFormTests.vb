@@ -1,5 +1,5 @@
 ''' <summary>
-''' The entry dialog and the details pane (jobs 17-18, 22-23, 35) on one database made through the
+''' The entry dialog and the details pane on one database made through the
 ''' program: a list of things with a field of every type, and a list of parts its linked-entries
 ''' field points to, whose linked-list field shows the things that link a part.
 ''' </summary>

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Import, export, print, publish and the global hot keys (jobs 30-34 and 36), on copies of one
+''' Import, export, print, publish and the global hot keys, on copies of one
 ''' database made as the program makes one: a list Books (Title, Pages, Price, Published, Read,
 ''' Notes and the calculated Twice) and a list Clips (Shot), both in the navigation.
 ''' </summary>

@@ -1,5 +1,5 @@
 ''' <summary>
-''' The list grid (jobs 16-24) on one database made through the program: a list of items with text,
+''' The list grid on one database made through the program: a list of items with text,
 ''' number, money, date, check box, category, id, image, note, calculated and linked-entries
 ''' columns, whose default view sorts by name, drops negative quantities, colours rows by their
 ''' status and makes done rows bold; and a list of parts the items link to.

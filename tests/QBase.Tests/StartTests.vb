@@ -1,5 +1,5 @@
 ''' <summary>
-''' The start and the file screens (jobs 1-12): each through the main window the program makes, its
+''' The start and the file screens: each through the main window the program makes, its
 ''' screens, ribbons and dialogs, with the user's data folder set up as the start sets it up.
 ''' </summary>
 Public Class StartTests

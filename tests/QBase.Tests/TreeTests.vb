@@ -1,5 +1,5 @@
 ''' <summary>
-''' The navigation tree, the object tree and list properties (jobs 13-15), each test on a new
+''' The navigation tree, the object tree and list properties, each test on a new
 ''' database made through the Create path and closed at its end.
 ''' </summary>
 Public Class TreeTests
