@@ -86,13 +86,13 @@ Friend Class CommonFunctionsHelper
     ''' Returns how many open forms have this Name, so 0 means none is open.
     ''' </summary>
     Public Function FormIsLoaded(ByVal FormName As String) As Integer
-        Dim _TimerExist As Integer = 0
+        Dim openCount As Integer = 0
         For Each frm As Form In Application.OpenForms
             If frm.Name = FormName Then
-                _TimerExist += 1
+                openCount += 1
             End If
         Next
-        Return _TimerExist
+        Return openCount
     End Function
 
 #End Region

@@ -138,7 +138,7 @@ Public Class ListImageColumnHelper
 
   Private Sub BW_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles BW.DoWork
     'read attachment (image)
-    Dim rectangle As Drawing.Image = Nothing
+    Dim thumbnail As Drawing.Image = Nothing
     Dim args As Tuple(Of Integer, Integer, Guid, Guid) = e.Argument
     thAttachments.FillByParams("SELECT * FROM [Attachments] WHERE ([AttColGuid] = @p1 AND [AttRowGuid] = @p2)",
                            New Object() {args.Item4, args.Item3}, True)
@@ -146,7 +146,7 @@ Public Class ListImageColumnHelper
     ' Only the attachment with index 0 is shown.
     drAttachments = dtAttachments.Rows.Find(New Object() {args.Item4, args.Item3, 0})
     If drAttachments IsNot Nothing Then
-      If rectangle Is Nothing OrElse (rectangle.Height < ReqHeight - 1) Then
+      If thumbnail Is Nothing OrElse (thumbnail.Height < ReqHeight - 1) Then
         If Not IsDBNull(drAttachments("AttContentBytes")) Then
           Dim imgdat As Byte() = CType(drAttachments("AttContentBytes"), Byte())
           If imgdat.Length > 0 Then
@@ -154,14 +154,14 @@ Public Class ListImageColumnHelper
             If img IsNot Nothing Then
               ' Keeps the aspect ratio. A 400x200 image at height 18 gives a width of 36.
               Dim w As Integer = ReqHeight * (img.Width / img.Height)
-              rectangle = img.GetThumbnailImage(w, ReqHeight, Nothing, IntPtr.Zero)
+              thumbnail = img.GetThumbnailImage(w, ReqHeight, Nothing, IntPtr.Zero)
               img.Dispose()
             End If
           End If
         End If
       End If
     End If
-      e.Result = Tuple.Create(Of Integer, Integer, Drawing.Image)(args.Item1, args.Item2, rectangle)
+      e.Result = Tuple.Create(Of Integer, Integer, Drawing.Image)(args.Item1, args.Item2, thumbnail)
   End Sub
   Private Sub BW_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BW.RunWorkerCompleted
     If MyLVC.IsDisposed OrElse MyLVC.Disposing Then Exit Sub

@@ -704,7 +704,7 @@ Public Class RibbonStripRenderer
     End Sub
 
     Protected Overrides Sub OnRenderItemCheck(ByVal e As ToolStripItemImageRenderEventArgs)
-        Dim pens As Pen = New Pen(Color.LightPink, CInt(1.0F))
+        Dim checkPen As Pen = New Pen(Color.LightPink, 1)
         Dim g1 As Graphics = e.Graphics
         Dim bounds As Rectangle = New Rectangle(Point.Empty, e.Item.Size)
         Dim points As Point() = New Point(8) {}
@@ -728,9 +728,9 @@ Public Class RibbonStripRenderer
         End Try
 
         Try
-            g1.DrawLines(pens, points)
+            g1.DrawLines(checkPen, points)
         Finally
-            pens.Dispose()
+            checkPen.Dispose()
         End Try
 
         'Draw the checkmark onto the checked item
