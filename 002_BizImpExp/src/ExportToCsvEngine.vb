@@ -65,7 +65,8 @@ Public Class ExportToCsvEngine
         ' The owner stays disabled until the export ends. ExportToFile catches its own
         ' exceptions, so the re-enable below is always reached.
         myOwner.Enabled = False
-        progressBar = New ProgressBar
+        ' A closed progress form is disposed, so a later export makes a new one.
+        If progressBar.IsDisposed Then progressBar = New ProgressBar
         With progressBar
             .myProgressBar.Minimum = 0
             ' The bar's Value is only ever set to a row index j, which is at most Count - 1,

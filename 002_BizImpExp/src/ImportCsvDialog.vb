@@ -615,9 +615,7 @@ Public Class ImportCsvDialog
         ' filling throws, the target is restored, the close is cancelled and the form is re-enabled.
         If Me.DialogResult = DialogResult.OK Then
             Me.Enabled = False
-            If progressBar Is Nothing OrElse progressBar.IsDisposed Then
-                progressBar = New ProgressBar
-            End If
+            If progressBar.IsDisposed Then progressBar = New ProgressBar
             With progressBar
                 .myProgressBar.Minimum = 0
                 .myProgressBar.Maximum = dtPreview.Rows.Count

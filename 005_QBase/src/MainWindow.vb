@@ -1096,7 +1096,7 @@ Public Class MainWindow
                     End Select
                 End If
             End If
-            If ImageIn IsNot Nothing Then ImageIn.Dispose()
+            ImageIn.Dispose()
             Me.Activate()
         End If
     End Sub
