@@ -119,9 +119,9 @@ Public Class DocListViewControl
                 .Height = TileHeight
                 .Image = thumbIndexImage
                 .Caption = fileName
-                ' Name is the key GetItemDataRow uses to find the row. When file names repeat,
-                ' every such tile maps to the first matching row.
+                ' The tile keeps its own row, so tiles of files with the same name stay apart.
                 .Name = fileName
+                .Tag = row
             End With
             myFlowLayoutPanel.Controls.Add(item)
 skip:
@@ -243,7 +243,7 @@ skip:
                 For Each item As Control In myFlowLayoutPanel.Controls
                     Dim thisItem As ItemControl = item
                     If thisItem.Checked Then
-                        Dim row As DataRow = GetItemDataRow(thisItem.Name)
+                        Dim row As DataRow = thisItem.Tag
                         ' Each file is written under its tile name, which is the stored file name.
                         Dim targetPath As String = folderBrowser.SelectedPath & "\" & thisItem.Name
                         StreamConvertHelper.BytesToFile(row.Item(ByteDataPropertyName), targetPath)
@@ -290,7 +290,7 @@ skip:
                 For myLoopCounter As Integer = myControlsCount - 1 To 0 Step -1
                     Dim thisItem As ItemControl = myFlowLayoutPanel.Controls(myLoopCounter)
                     If thisItem.Checked Then
-                        Dim row As DataRow = GetItemDataRow(thisItem.Name)
+                        Dim row As DataRow = thisItem.Tag
                         If row IsNot Nothing Then
                             DataModified = True
                             ' Tiles with no matching row are still removed from view.
@@ -347,6 +347,7 @@ skip:
                                     .Image = thumbIndexImage
                                     .Caption = fileInfo.Name
                                     .Name = fileInfo.Name
+                                    .Tag = row
                                 End With
                                 myFlowLayoutPanel.Controls.Add(item)
                                 sourceBytes = Nothing

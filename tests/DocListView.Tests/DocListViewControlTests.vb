@@ -170,6 +170,12 @@ Public Class DocListViewControlTests
         Assert.NotEqual(DataRowState.Deleted, table.Rows(0).RowState)
         Assert.Equal("a.bin", Assert.Single(Tiles()).Name)
         Assert.True(list.DataModified)
+
+        ' A second file of the same name: its own tile deletes its own row.
+        LoadStored("a.bin")
+        MouseOn(Tiles()(1), "OnClick")
+        ClickButton("tsbtnX", Sub(dlg) PressButton(dlg, "Yes"))
+        Assert.Equal({False, True}, table.Rows.Cast(Of DataRow)().Select(Function(r) r.RowState = DataRowState.Deleted))
     End Sub
 
     <Fact>
