@@ -169,6 +169,8 @@ Public Class NumFieldControl
 
     Private Function ApplySeparator() As Globalization.NumberFormatInfo
         Me.nfi.NumberGroupSeparator = Me.fThousandSep
+        ' The decimal point is the database's, as in the list designer.
+        If TreeData.GetDbParamAsString("DecimalPoint") <> "" Then Me.nfi.NumberDecimalSeparator = TreeData.GetDbParamAsString("DecimalPoint")
         Return Me.nfi
     End Function
 

@@ -59,13 +59,14 @@ Public Class NumFieldControlOld
             ' the shown text and raises TextChanged.
             If fThousandSep <> "" Then MyTextBox.Text = MyTextBox.Text.Replace(fThousandSep, "")
             b_valueInt = 0
-            ' Text that does not parse yields 0. Parsing uses the thread's current culture, not
-            ' nfi.
-            Integer.TryParse(MyTextBox.Text, b_valueInt)
+            ' Text that does not parse yields 0. Parsing uses nfi, as formatting does.
+            Integer.TryParse(MyTextBox.Text, NumberStyles.Integer, nfi, b_valueInt)
             Return b_valueInt
         End Get
         Set(value As Integer)
             b_valueInt = value
+            ' Assigning Nothing here throws, so fThousandSep must be set first.
+            nfi.NumberGroupSeparator = fThousandSep
             MyTextBox.Text = value.ToString(fFormat, nfi)
             Me.Text = MyTextBox.Text
             ' Assigning a value counts as a refresh. fModified is cleared after the text change,
@@ -73,9 +74,6 @@ Public Class NumFieldControlOld
             fModified = False ' Refresh Action
             Me.Name = fGuid.ToString
             MyLabel.Text = fName
-            ' Setting the separator after formatting means it only affects the next formatting
-            ' call. Assigning Nothing here throws, so fThousandSep must be set first.
-            nfi.NumberGroupSeparator = fThousandSep
         End Set
     End Property
 
@@ -83,17 +81,19 @@ Public Class NumFieldControlOld
         Get
             If fThousandSep <> "" Then MyTextBox.Text = MyTextBox.Text.Replace(fThousandSep, "")
             b_valueMoney = 0
-            Decimal.TryParse(MyTextBox.Text, b_valueMoney)
+            Decimal.TryParse(MyTextBox.Text, NumberStyles.Number, nfi, b_valueMoney)
             Return b_valueMoney
         End Get
         Set(value As Decimal)
             b_valueMoney = value
+            nfi.NumberGroupSeparator = fThousandSep
+            ' The decimal point is the database's, as in the list designer.
+            If TreeData.GetDbParamAsString("DecimalPoint") <> "" Then nfi.NumberDecimalSeparator = TreeData.GetDbParamAsString("DecimalPoint")
             MyTextBox.Text = value.ToString(fFormat, nfi)
             Me.Text = MyTextBox.Text
             fModified = False ' Refresh Action
             Me.Name = fGuid.ToString
             MyLabel.Text = fName
-            nfi.NumberGroupSeparator = fThousandSep
         End Set
     End Property
 
@@ -252,7 +252,7 @@ Public Class NumFieldControlOld
     End Sub
 
     Private Sub MyTextBox_TextChanged(sender As Object, e As EventArgs) Handles MyTextBox.TextChanged
-        If InitialValue.ToString <> Me.Text Then fModified = True Else fModified = False
+        If InitialValue.ToString <> MyTextBox.Text Then fModified = True Else fModified = False
         Me.Text = MyTextBox.Text
     End Sub
 
@@ -335,10 +335,10 @@ Public Class NumFieldControlOld
             Case FieldTypeEnum.Int4
                 Dim _intermediate_i As Integer
                 ' Text that does not parse is left unchanged.
-                If Integer.TryParse(MyTextBox.Text, _intermediate_i) Then MyTextBox.Text = _intermediate_i.ToString(fFormat, nfi)
+                If Integer.TryParse(MyTextBox.Text, NumberStyles.Integer, nfi, _intermediate_i) Then MyTextBox.Text = _intermediate_i.ToString(fFormat, nfi)
             Case FieldTypeEnum.Money
                 Dim _intermediate_m As Decimal
-                If Decimal.TryParse(MyTextBox.Text, _intermediate_m) Then MyTextBox.Text = _intermediate_m.ToString(fFormat, nfi)
+                If Decimal.TryParse(MyTextBox.Text, NumberStyles.Number, nfi, _intermediate_m) Then MyTextBox.Text = _intermediate_m.ToString(fFormat, nfi)
         End Select
     End Sub
 

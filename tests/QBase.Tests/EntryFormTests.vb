@@ -270,6 +270,34 @@ Public Class EntryFormTests
         Press(StripItem(p, "tsbtnCancelChanges"))
         Assert.Equal("box 3", name.Text)
         Assert.Equal("box 3", Stored(Db.Things, Db.Box, "Name"))
+
+        ' A price grouped with dots under the database's decimal comma is saved back as it was.
+        Dim cs As String = DbManager.DbConnStr
+        Using th As New BizSqlHelpers.SqlCeTableHelper(cs, "ColInfo", False, True)
+            th.FillByParam("ColGuid", Db.Col("Price"), True)
+            th.DataTable.Rows(0)("ColThousandsSep") = "."
+            th.Update()
+        End Using
+        Using th As New BizSqlHelpers.SqlCeTableHelper(cs, Db.Things.ToString, False, True)
+            th.FillByParam(ListEngine.RowGuidColName, Db.Box, True)
+            th.DataTable.Rows(0)(Db.Col("Price").ToString) = 1234.56D
+            th.Update()
+        End Using
+        TreeData.SetDbParam("DecimalPoint", ",", True)
+        Try
+            SelectEntry(OpenList(Db.Things), Db.Box)
+            Assert.Equal("1.234,56", Inner(Of TextBox)(Field(PaneOf(), "Price")).Text)
+            Press(StripItem(PaneOf(), "tsbtnEditMode"))
+            Press(StripItem(PaneOf(), "tsbtnAcceptChanges"))
+            Assert.Equal(1234.56D, Stored(Db.Things, Db.Box, "Price"))
+        Finally
+            TreeData.SetDbParam("DecimalPoint", ".", True)
+            Using th As New BizSqlHelpers.SqlCeTableHelper(cs, "ColInfo", False, True)
+                th.FillByParam("ColGuid", Db.Col("Price"), True)
+                th.DataTable.Rows(0)("ColThousandsSep") = DBNull.Value
+                th.Update()
+            End Using
+        End Try
     End Sub
 
     <Fact>
