@@ -170,7 +170,8 @@ Public Class NumFieldControl
     Private Function ApplySeparator() As Globalization.NumberFormatInfo
         Me.nfi.NumberGroupSeparator = Me.fThousandSep
         ' The decimal point is the database's, as in the list designer.
-        If TreeData.GetDbParamAsString("DecimalPoint") <> "" Then Me.nfi.NumberDecimalSeparator = TreeData.GetDbParamAsString("DecimalPoint")
+        Dim decimalPoint As String = TreeData.GetDbParamAsString("DecimalPoint")
+        If decimalPoint <> "" Then Me.nfi.NumberDecimalSeparator = decimalPoint
         Return Me.nfi
     End Function
 

@@ -88,7 +88,8 @@ Public Class NumFieldControlOld
             b_valueMoney = value
             nfi.NumberGroupSeparator = fThousandSep
             ' The decimal point is the database's, as in the list designer.
-            If TreeData.GetDbParamAsString("DecimalPoint") <> "" Then nfi.NumberDecimalSeparator = TreeData.GetDbParamAsString("DecimalPoint")
+            Dim decimalPoint As String = TreeData.GetDbParamAsString("DecimalPoint")
+            If decimalPoint <> "" Then nfi.NumberDecimalSeparator = decimalPoint
             MyTextBox.Text = value.ToString(fFormat, nfi)
             Me.Text = MyTextBox.Text
             fModified = False ' Refresh Action
