@@ -273,11 +273,14 @@ Public Class EntryFormTests
 
         ' A price grouped with dots under the database's decimal comma is saved back as it was.
         Dim cs As String = DbManager.DbConnStr
-        Using th As New BizSqlHelpers.SqlCeTableHelper(cs, "ColInfo", False, True)
-            th.FillByParam("ColGuid", Db.Col("Price"), True)
-            th.DataTable.Rows(0)("ColThousandsSep") = "."
-            th.Update()
-        End Using
+        Dim setPriceGrouping = Sub(sep As Object)
+                                   Using th As New BizSqlHelpers.SqlCeTableHelper(cs, "ColInfo", False, True)
+                                       th.FillByParam("ColGuid", Db.Col("Price"), True)
+                                       th.DataTable.Rows(0)("ColThousandsSep") = sep
+                                       th.Update()
+                                   End Using
+                               End Sub
+        setPriceGrouping(".")
         Using th As New BizSqlHelpers.SqlCeTableHelper(cs, Db.Things.ToString, False, True)
             th.FillByParam(ListEngine.RowGuidColName, Db.Box, True)
             th.DataTable.Rows(0)(Db.Col("Price").ToString) = 1234.56D
@@ -292,11 +295,7 @@ Public Class EntryFormTests
             Assert.Equal(1234.56D, Stored(Db.Things, Db.Box, "Price"))
         Finally
             TreeData.SetDbParam("DecimalPoint", ".", True)
-            Using th As New BizSqlHelpers.SqlCeTableHelper(cs, "ColInfo", False, True)
-                th.FillByParam("ColGuid", Db.Col("Price"), True)
-                th.DataTable.Rows(0)("ColThousandsSep") = DBNull.Value
-                th.Update()
-            End Using
+            setPriceGrouping(DBNull.Value)
         End Try
     End Sub
 
